@@ -729,7 +729,7 @@ Public Class UnchinPrintEntity
 
         End If
 
-        Return dtsData1.FirstOrDefault
+        Return dtsData1.AsEnumerable().FirstOrDefault
 
     End Function
 

@@ -282,6 +282,36 @@ Partial Class DeliveryLabelForm
     End Sub
 
     ''' <summary>
+    ''' メーラー連携ボタンのクリックイベント処理（チェックされている行が対象）
+    ''' </summary>
+    Public Sub MailerRenkei()
+        Dim lstKANRI_NO As New List(Of String)
+        For i As Integer = 1 To frgGrid.Rows.Count - 1
+            If CBool(frgGrid(i, "選択")) Then lstKANRI_NO.Add(CStr(frgGrid(i, "kanri_no")))
+        Next
+        Dim frm As New Sub420107M01P02V01_1(lstKANRI_NO)
+        frm.ShowDialog()
+    End Sub
+
+    ''' <summary>
+    ''' 仮引受送信ボタンのクリックイベント処理
+    ''' </summary>
+    Public Sub KariHikiukeSousin()
+        Dim waiting As New WaitingForm(Me)
+        waiting.Name = "GotoKariSousin"
+        waiting.ShowDialog()
+    End Sub
+
+    ''' <summary>
+    ''' 運賃一括計算ボタンのクリックイベント処理
+    ''' </summary>
+    Public Sub UnchinIkkatsuKeisan()
+        Dim waiting As New WaitingForm(Me)
+        waiting.Name = "UnchinUpdate"
+        waiting.ShowDialog()
+    End Sub
+
+    ''' <summary>
     ''' WaitingFormを伴う処理を実行
     ''' </summary>
     ''' <remarks></remarks>

@@ -41,7 +41,6 @@ Partial Public Class DeliveryLabelForm
 
     '2013/5/27 配達指定コードの合致処理(R-PS連携追加時に追加) START ----------------------
     '配達指定名称コードの辞書オブジェクトを用意する
-    Private HaiSTListDT As DataTable = T070SigStgMst.GetCodeList("34")
     '2013/5/27 配達指定コードの合致処理(R-PS連携追加時に追加) END ----------------------
 
     Public Sub New(ByVal argStartMode As String)

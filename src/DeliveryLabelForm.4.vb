@@ -311,13 +311,13 @@ Partial Public Class DeliveryLabelForm
         frgGrid.Cols("sakasama_ng_kbn").DataMap = fnc.GetComboHash("逆さま厳禁区分")
         frgGrid.Cols("shitadumi_ng_kbn").DataMap = fnc.GetComboHash("下積み厳禁区分")
         ' This column draws on two code categories, 商品サイズ区分 and 商品厚さ区分, through one call.
-        frgGrid.Cols("size_kbn").DataMap = fnc.GetComboHash_2("商品サイズ区分", "商品厚さ区分")
+        frgGrid.Cols("size_kbn").DataMap = fnc.GetComboHashFromTwoCodes("商品サイズ区分", "商品厚さ区分")
         ' This column uses GetComboHash_CodeNm rather than GetComboHash, so its display text may
         ' be built differently from the other code columns.
         frgGrid.Cols("field_yobi05").DataMap = fnc.GetComboHash_CodeNm("重量ゆうパック区分")
         frgGrid.Cols("haitatsushitei_sbt").DataMap = fnc.GetComboHash("速達・配達日指定種別")
         ' This column draws on two categories of delivery time band, 配達時間帯区分 and 配達時間帯区分（郵便）.
-        frgGrid.Cols("haitatsushitei_zon_kbn").DataMap = fnc.GetComboHash_3("配達時間帯区分", "配達時間帯区分（郵便）")
+        frgGrid.Cols("haitatsushitei_zon_kbn").DataMap = fnc.GetComboHashFromTwoCodesAll("配達時間帯区分", "配達時間帯区分（郵便）")
         frgGrid.Cols("field_yobi03").DataMap = fnc.GetComboHash("定形外郵便物規格設定区分")
         frgGrid.Cols("cvs_hanbetsu_cd").DataMap = fnc.GetComboHash("コンビニ等判別コード")
         frgGrid.Cols("cvs_gyosya_cd").DataMap = fnc.GetComboHash("コンビニ等受取 通販業者コード")
@@ -411,7 +411,7 @@ Partial Public Class DeliveryLabelForm
         ' can show different names for the same ID.
         Me.frgGrid.Cols("saki_login_user_nm").DataMap = pDictionary_user_s
         ' This column uses a separate helper with extra arguments, unlike the other code columns.
-        frgGrid.Cols("tax_rate_kbn").DataMap = fnc.GetComboHash_4("消費税率区分", True, String.Empty)
+        frgGrid.Cols("tax_rate_kbn").DataMap = fnc.GetComboHashSorted("消費税率区分", True, String.Empty)
 
         ' One CellStyle variable is reused for all three styles. Each With block must finish
         ' before the next Styles.Add reassigns it.

@@ -1,0 +1,33 @@
+Imports jp.pelrora.LabelPrintClient.Z01I01V01.Configuration
+
+''' <summary>
+''' 起動処理（メニューのサインイン代替）
+''' </summary>
+Public Module Program
+
+    ''' <summary>
+    ''' 起動します。引数なし：固定セッションで開く。引数あり：起動モード 会員ID PCID グループID ユーザID
+    ''' </summary>
+    ''' <param name="args">起動引数</param>
+    <STAThread()>
+    Public Sub Main(ByVal args As String())
+        Application.EnableVisualStyles()
+        SystemContext.Initialize()
+        Dim frm As DeliveryLabelForm
+        If args.Length = 0 Then
+            frm = New DeliveryLabelForm()
+        Else
+            SystemContext.ComMemberID = args(1).PadRight(8)
+            SystemContext.ComPcID = args(2).PadRight(4)
+            SystemContext.LoginGroupID = args(3).PadRight(30)
+            SystemContext.LoginUserID = args(4).PadRight(30)
+            frm = New DeliveryLabelForm(args(0))
+        End If
+        Application.Run(frm)
+        'メニューへ画面ジャンプ先を返す
+        If Not String.IsNullOrEmpty(frm.retResult) Then
+            Console.WriteLine(frm.retResult)
+        End If
+    End Sub
+
+End Module
