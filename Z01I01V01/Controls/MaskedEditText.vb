@@ -73,6 +73,19 @@ Namespace Controls
         ''' 必須項目か
         ''' </summary>
         Public Property IsRequired As Boolean
+
+        ''' <summary>
+        ''' 入力値（何も入力されていないときは空文字。プロンプトとリテラルだけの文字列を返さない）
+        ''' </summary>
+        Public Overrides Property Text As String
+            Get
+                If MaskedTextProvider IsNot Nothing AndAlso MaskedTextProvider.AssignedEditPositionCount = 0 Then Return String.Empty
+                Return MyBase.Text
+            End Get
+            Set(ByVal value As String)
+                MyBase.Text = value
+            End Set
+        End Property
 #End Region
 
 #Region "イベント"

@@ -234,6 +234,22 @@ Namespace Forms
         End Sub
 
         ''' <summary>
+        ''' 閉じる時（WM_CLOSE）は項目チェックを行わない（Mono は閉じる前に全項目の Validating を起こすため）。
+        ''' </summary>
+        Protected Overrides Sub WndProc(ByRef m As Message)
+            If m.Msg <> &H10 Then
+                MyBase.WndProc(m)
+                Return
+            End If
+            m_IsCheckGroup = True
+            Try
+                MyBase.WndProc(m)
+            Finally
+                m_IsCheckGroup = False
+            End Try
+        End Sub
+
+        ''' <summary>
         ''' 閉じる時にトグル表示状態を保存する。
         ''' </summary>
         Protected Overrides Sub OnFormClosing(ByVal e As FormClosingEventArgs)
@@ -311,6 +327,7 @@ Namespace Forms
                 Loop
             End Using
             m_TitleLabel = New Label With {
+                .Name = "lblTitle",
                 .Dock = DockStyle.Top,
                 .Height = TITLE_HEIGHT,
                 .Text = m_ProgramName,

@@ -1,0 +1,92 @@
+Imports jp.pelrora.LabelPrintClient.Z01I01V01.Controls
+Imports Xunit
+
+''' <summary>
+''' 一覧画面：起動、検索、クリア、行の選択
+''' </summary>
+Public Class ListTests
+    Inherits UiTest
+
+    <Fact>
+    Public Sub Job1_OpensInMode0WithDropDownsAndFirstSearch()
+        AddShipment("K0001", "T0001")
+        Dim frm As DeliveryLabelForm = OpenList()
+        Assert.Equal(DeliveryLabelForm.FORM_NM_0, frm.Text)
+        Assert.Equal("発送予定日", Ctl(Of DropDown)(frm, "cmbHIDUKE_KBN").Text)
+        Dim users As DropDown = Ctl(Of DropDown)(frm, "cmbLOGIN_USER_ID")
+        Assert.True(users.Items.Count >= 2)
+        Assert.Equal("144", users.Value)
+        Assert.Equal("表示件数：1", Ctl(Of Label)(frm, "lblRowCnt").Text)
+        Assert.Equal("T0001", Ctl(Of FlexGridEx)(frm, "frgGrid")(1, "tsuiseki_no"))
+    End Sub
+
+    <Theory>
+    <InlineData("1", DeliveryLabelForm.FORM_NM_1, "MediumPurple", True)>
+    <InlineData("2", DeliveryLabelForm.FORM_NM_2, "LightSkyBlue", False)>
+    Public Sub Job1_StartModesSetTitleColourAndFareButton(ByVal argMode As String, ByVal argTitle As String, ByVal argColor As String, ByVal argFare As Boolean)
+        Dim frm As DeliveryLabelForm = OpenList(argMode)
+        Assert.Equal(argTitle, frm.Text)
+        Assert.Equal(Color.FromName(argColor).ToArgb(), Ctl(Of Label)(frm, "lblTitle").BackColor.ToArgb())
+        Assert.Equal(argFare, Bar(frm, "運賃一括計算").Visible)
+    End Sub
+
+    <Fact>
+    Public Sub Job2_SearchFiltersAndReportsNoMatch()
+        AddShipment("K0001", "T0001")
+        AddShipment("K0002", "T0002")
+        Dim frm As DeliveryLabelForm = OpenList()
+        Dim grid As FlexGridEx = Ctl(Of FlexGridEx)(frm, "frgGrid")
+        Assert.Equal(3, grid.Rows.Count)
+        Ctl(Of EditText)(frm, "txtTSUISEKI_NO").Text = "T0002"
+        Ctl(Of Button)(frm, "btnSearch").PerformClick()
+        Assert.Equal("表示件数：1", Ctl(Of Label)(frm, "lblRowCnt").Text)
+        Assert.Equal("K0002", grid(1, "kanri_no"))
+        Assert.Empty(Messages)
+        Ctl(Of EditText)(frm, "txtTSUISEKI_NO").Text = "T9"
+        Ctl(Of Button)(frm, "btnSearch").PerformClick()
+        Assert.Equal("表示件数：0", Ctl(Of Label)(frm, "lblRowCnt").Text)
+        Assert.Equal({"該当するデータがありません。"}, Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Job4_ClearResetsTheFilterGroup()
+        Dim frm As DeliveryLabelForm = OpenList()
+        Ctl(Of EditText)(frm, "txtTSUISEKI_NO").Text = "T0002"
+        Ctl(Of DropDown)(frm, "cmbHIDUKE_KBN").Text = "出荷期限日"
+        Ctl(Of CheckBoxEx)(frm, "chkGomi").Checked = True
+        Ctl(Of RadioButtonEx)(frm, "rdoEnablkhikiuke_sagyo_ymd_1").Checked = True
+        Ctl(Of Button)(frm, "btnClear").PerformClick()
+        Assert.Equal(String.Empty, Ctl(Of EditText)(frm, "txtTSUISEKI_NO").Text)
+        Assert.Equal("発送予定日", Ctl(Of DropDown)(frm, "cmbHIDUKE_KBN").Text)
+        Assert.False(Ctl(Of CheckBoxEx)(frm, "chkGomi").Checked)
+        Assert.True(Ctl(Of RadioButtonEx)(frm, "rdoEnablkhikiuke_sagyo_ymd_0").Checked)
+    End Sub
+
+    <Fact>
+    Public Sub Job8_TickingRowsCountsAndEnablesButtons()
+        AddShipment("K0001", "T0001")
+        AddShipment("K0002", "T0002")
+        Dim frm As DeliveryLabelForm = OpenList()
+        Dim grid As FlexGridEx = Ctl(Of FlexGridEx)(frm, "frgGrid")
+        Dim selected As Label = Ctl(Of Label)(frm, "lblSelectedCnt")
+        Assert.False(Bar(frm, "ゴミ箱へ").Enabled)
+
+        ClickCell(grid, 1, grid.Cols("選択").Index)
+        Assert.Equal("選択件数：1", selected.Text)
+        Assert.True(Bar(frm, "ゴミ箱へ").Enabled)
+        Assert.True(Bar(frm, "送り状再印刷").Enabled)
+
+        ClickCell(grid, 1, grid.Cols("選択").Index)
+        Assert.Equal("選択件数：0", selected.Text)
+        Assert.False(Bar(frm, "ゴミ箱へ").Enabled)
+
+        SendKey(frm, Keys.Control Or Keys.A)
+        Assert.True(Ctl(Of CheckBox)(frm, "chkAll").Checked)
+        Assert.Equal("選択件数：2", selected.Text)
+        Assert.True(Bar(frm, "帳票印刷").Enabled)
+
+        Ctl(Of CheckBox)(frm, "chkAll").Checked = False
+        Assert.Equal("選択件数：0", selected.Text)
+    End Sub
+
+End Class
