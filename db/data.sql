@@ -5,17 +5,42 @@
 INSERT INTO T070MemberDic (com_member_id, com_pc_id, com_member_nm, env_kbn, acd_status_lbk_xst)
 VALUES ('001', '001', 'サンプル商会', '1', '0');
 
+-- 利用者 145 は追跡番号最新情報取込を使う（ファイル@1取り込み（代引まとめ精算）が使え、複写は使えない）
 INSERT INTO T070UsrLinMst (com_member_id, com_pc_id, login_group_id, login_user_id, login_user_name, del_kbn,
                            tsuiseki_no_torikomi_flg, e_mail)
 VALUES ('001', '001', '001', '144', '山田　花子', '0', '0', 'hanako.yamada@example.jp'),
-       ('001', '001', '001', '145', '佐藤　太郎', '0', '0', 'taro.sato@example.jp');
+       ('001', '001', '001', '145', '佐藤　太郎', '0', '1', 'taro.sato@example.jp');
 
 -- 支店連携可否（起動モード 2 の検索が読む）
 INSERT INTO T070MemberLinDic (com_member_id, com_pc_id, login_user_id, far_mot_cd, apl_stt_ymd, apl_tmt_ymd,
                               siten_ren_kahi_kbn)
 VALUES ('001', '001', '144', '001', 20000101, 29991231, '1');
 
+-- 運賃計算の引当（運賃商品辞書・運賃辞書。運賃辞書の optfix_dat_kbn は仮引受送信・追跡番号最新情報取込のオプション）、差出事業所、住所検索エンジンの辞書（郵便番号一覧）
+INSERT INTO T070MemberFarPdtDic (com_member_id, com_pc_id, far_mot_cd, apl_stt_ymd, apl_tmt_ymd, shinnsei098,
+                                 ent_cod, bes_cod, dep001_cod, dep002_cod, kamotsu_shohin_cd, daibiki_kbn)
+VALUES ('001', '001', '001', 20000101, 29991231, '1', 'E01', 'B01', 'D01', 'D02', '001', '2');
+INSERT INTO T070MemberFarDic (com_member_id, com_pc_id, LbrCorCod, LbrOBsCod, optfix_dat_kbn)
+VALUES ('001', '001', '1000', '0001', '1');
+INSERT INTO T021Office (CorCod, OBsCod, AllPfcCod, CtyDivWadTwnVlgCod) VALUES ('1000', '0001', '13', '101');
+INSERT INTO T021PostalCodeList (zip, BEsPrvMilBoxDiv, AdrNam, JisCod)
+VALUES ('100-0013', '0', '東京都千代田区霞が関', '13101012000'),
+       ('160-0023', '0', '東京都新宿区西新宿', '13104078000'),
+       ('530-0001', '0', '大阪府大阪市北区梅田', '27127043000');
+
+-- メール雛形（宛先 To：お届け先メール１、CC：利用者メール、件名・本文：お届け先名＋様、項目：発送予定日・追跡番号・お届け先住所）
+INSERT INTO T070MstMailText (com_member_id, com_pc_id, login_user_id, mail_address_to, mail_address_cc, mail_address_bcc,
+                             mail_address_to_free, mail_address_cc_free, mail_address_bcc_free, mail_subject_direct_sbt,
+                             mail_body_direct_sbt, mail_subject_keisho, mail_body_keisho, mail_subject_memo1, mail_subject_memo2,
+                             mail_body_prefix, mail_body_text, mail_body_suffix, MAIL_BODY_TEXT01, MAIL_BODY_COMBO01,
+                             MAIL_BODY_TEXT02, MAIL_BODY_COMBO02, MAIL_BODY_TEXT03, MAIL_BODY_COMBO03)
+VALUES ('001', '001', '144', '0', '2', '', '', '', '', '0', '0', '1', '1', '【発送のお知らせ】', '',
+        'いつもご利用ありがとうございます。', 'ご注文の商品を発送いたしました。', 'サンプル商会', '発送予定日', '1', '追跡番号', '4',
+        'お届け先', '7');
+
 -- 34: 配達状況（状態コード→名称）、65: 厚さ区分（サイズ区分→厚さ種別）、67/1: 追跡照会 URL、70/0: 監視間隔
+-- 67/1 は constant01 + constant02 が URL。Mono の Process.Start(url) は url の最初の「"…" 」を開くプログラムとして
+-- PATH から探して残りを引数に渡すだけなので（xdg-open へは渡さない）、ブラウザの代替 stubs/browser を前に置く。
 INSERT INTO T070SigStgMst (sig_kbn, code_no, constant01, constant02, constant03)
 VALUES ('34', '5101', '引受', NULL, NULL),
        ('34', '5111', '配達中', NULL, NULL),
@@ -25,7 +50,7 @@ VALUES ('34', '5101', '引受', NULL, NULL),
        ('65', '1', '1', NULL, NULL),
        ('65', '2', '2', NULL, NULL),
        ('65', '3', '3', NULL, NULL),
-       ('67', '1', 'http://127.0.0.1/tracking?', '', 'req'),
+       ('67', '1', 'browser" "', 'http://127.0.0.1/tracking?', 'req'),
        ('70', '0', '0', NULL, NULL);
 
 -- 送り状ラベル設定（今日有効）と支店連携用

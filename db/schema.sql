@@ -171,7 +171,7 @@ CREATE TABLE T070MemberFarPdtDic (
   com_member_id char(8), com_pc_id char(4), far_mot_cd varchar(10),
   apl_stt_ymd numeric(8), apl_tmt_ymd numeric(8), shinnsei098 varchar(1),
   ent_cod varchar(10), bes_cod varchar(10), dep001_cod varchar(10), dep002_cod varchar(10),
-  kamotsu_shohin_cd varchar(3),
+  kamotsu_shohin_cd varchar(3), daibiki_kbn varchar(1),
   PRIMARY KEY (com_member_id, com_pc_id, far_mot_cd, apl_stt_ymd)
 );
 
@@ -266,8 +266,8 @@ CREATE TABLE T021Office (
   PRIMARY KEY (CorCod, OBsCod)
 );
 
--- 郵便番号一覧（BEsPrvMilBoxDiv = 事業所・私書箱区分）
+-- 郵便番号一覧（BEsPrvMilBoxDiv = 事業所・私書箱区分、AdrNam = 住所名称、JisCod = JIS 住所コード 11 桁）
 CREATE TABLE T021PostalCodeList (
-  zip varchar(8), BEsPrvMilBoxDiv varchar(1),
+  zip varchar(8), BEsPrvMilBoxDiv varchar(1), AdrNam varchar(100), JisCod varchar(11),
   PRIMARY KEY (zip)
 );

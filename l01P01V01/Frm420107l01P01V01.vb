@@ -1,14 +1,27 @@
+Imports jp.pelrora.LabelPrintClient.Z01I01V01.Entity
+Imports jp.pelrora.LabelPrintClient.Z01I01V01.Utility
+
 ''' <summary>
-''' 帳票印刷画面
+''' 帳票印刷画面（渡された管理番号の送り状を一覧表にして印刷する）
 ''' </summary>
 Public Class Frm420107l01P01V01
     Inherits Form
 
+#Region "定数"
+    ''' <summary>帳票名</summary>
+    Public Const REPORT_NM As String = "発送履歴一覧表"
+    ''' <summary>一覧の列（列名, 見出し, 幅）</summary>
+    Private Shared ReadOnly m_Columns(,) As String = {
+        {"kanri_no", "管理番号", "150"}, {"tsuiseki_no", "追跡番号", "110"}, {"haisoyoteidd_ymd", "発送予定日", "80"},
+        {"todoke_kokyaku_zip", "郵便番号", "70"}, {"todoke_kokyaku_adr1", "お届け先住所", "200"},
+        {"todoke_kokyaku1_nm", "お届け先名", "150"}, {"todoke_kokyaku_tel", "電話番号", "100"}}
+#End Region
+
 #Region "メンバ"
-    ''' <summary>印刷対象の管理番号</summary>
-    Private m_KanriNoList As List(Of String)
-    ''' <summary>呼出元プログラムID</summary>
-    Private m_ProgramId As String
+    ''' <summary>印刷対象の一覧</summary>
+    Private WithEvents grdList As DataGridView
+    ''' <summary>印刷ボタン</summary>
+    Private WithEvents btnPrint As Button
 #End Region
 
     ''' <summary>
@@ -17,8 +30,29 @@ Public Class Frm420107l01P01V01
     ''' <param name="argKanriNoList">印刷対象の管理番号</param>
     ''' <param name="argProgramId">呼出元プログラムID</param>
     Public Sub New(ByVal argKanriNoList As List(Of String), ByVal argProgramId As String)
-        m_KanriNoList = argKanriNoList
-        m_ProgramId = argProgramId
         Text = "帳票印刷"
+        Size = New Size(900, 500)
+        StartPosition = FormStartPosition.CenterParent
+        grdList = New DataGridView With {.Name = "grdList", .Dock = DockStyle.Fill, .ReadOnly = True, .AllowUserToAddRows = False,
+                                         .AutoGenerateColumns = False, .RowHeadersVisible = False}
+        For i As Integer = 0 To m_Columns.GetLength(0) - 1
+            grdList.Columns.Add(New DataGridViewTextBoxColumn With {
+                .Name = m_Columns(i, 0), .DataPropertyName = m_Columns(i, 0), .HeaderText = m_Columns(i, 1), .Width = CInt(m_Columns(i, 2))})
+        Next
+        grdList.DataSource = T070DpcPlnTrxHer.GetShipmentData(argKanriNoList)
+        btnPrint = New Button With {.Name = "btnPrint", .Text = "印刷", .Dock = DockStyle.Bottom, .Height = 32}
+        Controls.Add(grdList)
+        Controls.Add(btnPrint)
     End Sub
+
+#Region "イベント"
+    ''' <summary>
+    ''' 印刷ボタン：一覧を帳票として印刷して閉じる。
+    ''' </summary>
+    Private Sub btnPrint_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnPrint.Click
+        ReportPrinter.PrintGrid(REPORT_NM, grdList)
+        DialogResult = DialogResult.OK
+    End Sub
+#End Region
+
 End Class

@@ -794,8 +794,8 @@ Public Class UnchinPrintEntity
 
         '復元処理に関しては未連携のものは更新しない
         If argRecover Then
-            If argStartMode = 0 And argStartMode = 1 Then
-                '窓口or出荷の場合は更新対象を連携済のものに限定する
+            If argStartMode = 1 Then
+                '出荷の場合は更新対象を連携済のものに限定する（窓口の一覧には未連携のものもあるため限定しない）
                 '#1305 窓口 復元の誤り
                 strQuery.AppendLine(" AND EXISTS(SELECT T070DpcPlnTrxHer_2.kanri_no FROM T070DpcPlnTrxHer_2 ")
                 strQuery.AppendLine(" WHERE T070DpcPlnTrxHer_2.com_member_id  = T070DpcPlnTrxHer_3.com_member_id ")
@@ -2105,7 +2105,7 @@ Public Class UnchinPrintEntity
         If String.IsNullOrEmpty(SystemContext.LoginGroupID.Trim) Then
             yubinUnchinParam.login_group_id = String.Empty.PadRight(30, "Z"c)
         Else
-            yubinUnchinParam.login_group_id = SystemContext.LoginUserID
+            yubinUnchinParam.login_group_id = SystemContext.LoginGroupID
         End If
         yubinUnchinParam.login_user_id = SystemContext.LoginUserID
 

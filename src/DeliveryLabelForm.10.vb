@@ -463,6 +463,7 @@ Partial Public Class DeliveryLabelForm
                                 kanri_no = Utility.Core.ReplaceNullValueAsString(frgGrid(i, "kanri_no"), String.Empty)
                                 dtGrid.Rows.Add(rowCounter, kanri_no)
                                 rowCounter += 1
+                                Exit For
                             End If
                         Next
                     End If

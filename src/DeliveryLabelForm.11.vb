@@ -312,6 +312,18 @@ Partial Class DeliveryLabelForm
     End Sub
 
     ''' <summary>
+    ''' 監視タイマー：監視開始時刻から監視間隔（時間）が過ぎ、ほかの処理が実行中でなければ出荷先連携データを受信し、監視メッセージを表示する
+    ''' </summary>
+    Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Timer1.Tick
+        If SubKanshiMsgForm.ExecuteExists OrElse Now < SubKanshiMsgForm.LoadTime.AddHours(SubKanshiMsgForm.KanshiInterval) Then Exit Sub
+        SubKanshiMsgForm.LoadTime = SubKanshiMsgForm.LoadTime.AddHours(SubKanshiMsgForm.KanshiInterval)
+        Dim waiting As New WaitingForm(Me)
+        waiting.Name = "SyukaJusin"
+        waiting.ShowDialog()
+        SubKanshiMsgForm.RefreshForm()
+    End Sub
+
+    ''' <summary>
     ''' WaitingFormを伴う処理を実行
     ''' </summary>
     ''' <remarks></remarks>
@@ -449,14 +461,14 @@ Partial Class DeliveryLabelForm
                             ' 運賃計算子に搭載されているままの項目値の場合(※初期値)トリム処理後スペースになる為ジャンプ時には考慮
                             GridKanriNo = ReplaceNullValueAsString(frgGrid.Rows(i)("todoke_kokyaku_key_cd"), String.Empty).Trim
                             ' 届け先顧客Keyが同じレコードがグリッドに複数存在する
-                            If ErrKey.Contains(CStr(frgGrid.Rows(i)("todoke_kokyaku_key_cd"))) Then
+                            If ErrKey.Contains(GridKanriNo) Then
                                 MessageBox.Show(MessageManger.GetMessage("E0742019112"), "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                                 Return False
                             End If
 
                             If GridKanriNo <> String.Empty Then
                                 ' 管理NO退避
-                                ErrKey.Add(CStr(frgGrid.Rows(i)("todoke_kokyaku_key_cd")))
+                                ErrKey.Add(GridKanriNo)
                                 ' The master is queried only until one selected key is found to
                                 ' exist already. DataInsert then means at least one selected
                                 ' recipient is already registered.

@@ -386,9 +386,8 @@ Partial Public Class DeliveryLabelForm
         If KanshiFlg = True Then
             '----- 2014/10/06 修正　検証項目No75対応 START -----
             Dim loadTime As DateTime = SubKanshiMsgForm.LoadTime
-            ' An unset LoadTime is recognized by its text form, so this test depends on the
-            ' current culture's date format.
-            If loadTime.ToString = "0001/01/01 0:00:00" Then
+            ' An unset LoadTime is its default value (0001/01/01 0:00:00).
+            If loadTime = DateTime.MinValue Then
                 Dim nowTime As DateTime = Now
                 ' The start time is cut to the whole hour, so 14:37:12 becomes 14:00:00. Once set,
                 ' it is not reset here, so later openings keep this hour and interval.

@@ -185,7 +185,7 @@ Partial Public Class DeliveryLabelForm
                 Me.frgGrid.DataSource IsNot Nothing AndAlso TypeOf Me.frgGrid.DataSource Is DataTable Then
                 Dim dtSource As DataTable = CType(Me.frgGrid.DataSource, DataTable)
                 'grid用テーブルから印刷区分で検索
-                If dtSource.AsEnumerable().Count(Function(x) Utility.Core.ReplaceNullValueAsString(x("selecteds"), "0") = "1") = 0 Then
+                If dtSource.AsEnumerable().Count(Function(x) CBool(Utility.Core.ReplaceNullValueAsString(x("選択"), "0"))) = 0 Then
                     Dim msg As String = Utility.MessageManger.GetMessage("E0742019009", "印刷対象データ")
                     MessageBox.Show(msg, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Return

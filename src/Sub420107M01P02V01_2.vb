@@ -267,8 +267,8 @@ Public Class Sub420107M01P02V01_2
                 strMailBody += Utility.Core.ReplaceNullValueAsString(drT070CodMst("code_nm"), String.Empty)
             End If
         End If
-        ' In VB "\r\n" is the four characters backslash, r, backslash, n, not a line break. Only
-        ' the Outlook path below replaces them with vbCrLf.
+        ' In VB "\r\n" is the four characters backslash, r, backslash, n, not a line break. Both
+        ' mail paths below replace them with vbCrLf.
         strMailBody = Utility.Core.ReplaceNullValueAsString(drMstMailText.Item("mail_body_prefix"), String.Empty) & "\r\n" & strMailBody
         strMailBody = strMailBody & "\r\n" & Utility.Core.ReplaceNullValueAsString(drMstMailText.Item("mail_body_text"), String.Empty)
 
@@ -525,7 +525,7 @@ Public Class Sub420107M01P02V01_2
             MessagesControl.MsgSubject = strMailSubject
 
             '本文
-            MessagesControl.MsgNoteText = strMailBody
+            MessagesControl.MsgNoteText = strMailBody.Replace("\r\n", vbCrLf)
 
             'メッセージ送信
             MessagesControl.Send(True)

@@ -15,13 +15,17 @@ Namespace Byd.Connection
     End Enum
 
     ''' <summary>
-    ''' データベース接続（1インスタンス = 1接続）
+    ''' データベース接続（1インスタンス = 1接続。同じスレッドでトランザクション中は GetInstance がその接続を共有する）
     ''' </summary>
     Public Class DataAccess
         Implements IDisposable
 
         Private m_Connection As NpgsqlConnection
         Private m_Transaction As NpgsqlTransaction
+        ''' <summary>このスレッドでトランザクション中のインスタンス</summary>
+        <ThreadStatic> Private Shared s_Current As DataAccess
+        ''' <summary>トランザクション中に GetInstance で得た場合の、接続とトランザクションを貸すインスタンス</summary>
+        Private m_Owner As DataAccess
 
         ''' <summary>
         ''' 接続文字列（SystemContext.Initialize が設定する）
@@ -29,9 +33,10 @@ Namespace Byd.Connection
         Public Shared Property ConnectionString As String
 
         ''' <summary>
-        ''' 新しい接続を開いて返します。
+        ''' 新しい接続を開いて返します。このスレッドでトランザクション中なら、その接続とトランザクションを共有するものを返します。
         ''' </summary>
         Public Shared Function GetInstance() As DataAccess
+            If s_Current IsNot Nothing Then Return New DataAccess With {.m_Owner = s_Current}
             Dim da As New DataAccess
             da.m_Connection = New NpgsqlConnection(ConnectionString)
             da.m_Connection.Open()
@@ -51,6 +56,7 @@ Namespace Byd.Connection
         Public Sub BeginTransaction()
             OpenConnection()
             m_Transaction = m_Connection.BeginTransaction()
+            s_Current = Me
         End Sub
 
         ''' <summary>
@@ -73,6 +79,7 @@ Namespace Byd.Connection
         Private Sub EndTransaction()
             m_Transaction.Dispose()
             m_Transaction = Nothing
+            If s_Current Is Me Then s_Current = Nothing
             m_Connection.Close()
         End Sub
 
@@ -80,6 +87,10 @@ Namespace Byd.Connection
         ''' コマンドを接続（とトランザクション）に結び付けます。
         ''' </summary>
         Friend Sub Attach(ByVal argCommand As NpgsqlCommand)
+            If m_Owner IsNot Nothing Then
+                m_Owner.Attach(argCommand)
+                Return
+            End If
             OpenConnection()
             argCommand.Connection = m_Connection
             argCommand.Transaction = m_Transaction
@@ -89,7 +100,11 @@ Namespace Byd.Connection
         ''' トランザクション外では実行のたびに接続をプールへ返します（呼び出し側が Dispose しなくても残らない）。
         ''' </summary>
         Friend Sub Release()
-            If m_Transaction Is Nothing Then m_Connection.Close()
+            If m_Owner IsNot Nothing Then
+                m_Owner.Release()
+            ElseIf m_Transaction Is Nothing Then
+                m_Connection.Close()
+            End If
         End Sub
 
         Private Sub OpenConnection()
@@ -97,6 +112,7 @@ Namespace Byd.Connection
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
+            If m_Owner IsNot Nothing Then Return
             If m_Transaction IsNot Nothing Then Rollback()
             m_Connection.Dispose()
         End Sub

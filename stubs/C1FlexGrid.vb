@@ -662,7 +662,15 @@ Namespace C1.Win.C1FlexGrid
             If m_View Is Nothing OrElse dc Is Nothing Then Return
             m_SortAsc = Not (m_SortCol = argCol AndAlso m_SortAsc)
             m_SortCol = argCol
+            ' セル単位のスタイルは行番号の位置に残る（データと一緒には動かない。呼び出し側はソート後に色付けをやり直す）
+            Dim styles As List(Of Dictionary(Of Column, CellStyle)) = Rows.m_List.Select(Function(rw) New Dictionary(Of Column, CellStyle)(rw.m_Styles)).ToList()
             m_View.Sort = "[" & dc.ColumnName.Replace("]", "\]") & "]" & If(m_SortAsc, " ASC", " DESC")
+            For i As Integer = 1 To Math.Min(styles.Count, Rows.Count) - 1
+                Rows(i).m_Styles.Clear()
+                For Each kv As KeyValuePair(Of Column, CellStyle) In styles(i)
+                    Rows(i).m_Styles(kv.Key) = kv.Value
+                Next
+            Next
             OnAfterSort(New SortColEventArgs(argCol, If(m_SortAsc, SortOrder.Ascending, SortOrder.Descending)))
             RefreshLayout()
         End Sub

@@ -1,9 +1,8 @@
-' Stand-in for the Outlook primary interop assembly (Microsoft.Office.Interop.Outlook, COM).
-' There is no COM here: creating ApplicationClass throws COMException("no mail client"), which is
-' what the caller (Sub420107M01P02V01_2.CheckOulook) expects when no mail client exists, so it
-' takes the MAPI path. Writing saved mails into a mail folder comes with a later issue.
-
-Imports System.Runtime.InteropServices
+' Stand-in for the Outlook primary interop assembly (Microsoft.Office.Interop.Outlook) and the mail client
+' behind it. There is no COM here: ApplicationClass is a plain class, and a mail item's Save writes the mail as a
+' file into the same mail folder as the MAPI stand-in (AxMSMAPI.vb). Under Mono Marshal.ReleaseComObject refuses
+' a non-COM object, so the caller's availability check (Sub420107M01P02V01_2.CheckOulook) answers False and the
+' mails go the MAPI way.
 
 Namespace Microsoft.Office.Interop.Outlook
 
@@ -32,18 +31,38 @@ Namespace Microsoft.Office.Interop.Outlook
     ''' <summary>メールクライアントのアプリケーション</summary>
     Public Class ApplicationClass
 
-        ''' <summary>メールクライアントがないため常に COMException</summary>
-        Public Sub New()
-            Throw New COMException("no mail client")
-        End Sub
-
+        ''' <summary>名前空間を返す（ログオン・ログオフは何もしない）</summary>
         Public Function GetNamespace(ByVal Type As String) As [NameSpace]
-            Return Nothing
+            Return New MailNameSpace
         End Function
 
+        ''' <summary>新しいメールアイテムを作る</summary>
         Public Function CreateItem(ByVal ItemType As OlItemType) As Object
-            Return Nothing
+            Return New Mail
         End Function
+
+        Private Class MailNameSpace
+            Implements [NameSpace]
+            Public Sub Logon(Optional ByVal Profile As Object = Nothing, Optional ByVal Password As Object = Nothing, _
+                             Optional ByVal ShowDialog As Object = Nothing, Optional ByVal NewSession As Object = Nothing) Implements [NameSpace].Logon
+            End Sub
+            Public Sub Logoff() Implements [NameSpace].Logoff
+            End Sub
+        End Class
+
+        Private Class Mail
+            Implements MailItem
+            Public Property [To] As String Implements MailItem.To
+            Public Property CC As String Implements MailItem.CC
+            Public Property BCC As String Implements MailItem.BCC
+            Public Property Subject As String Implements MailItem.Subject
+            Public Property Body As String Implements MailItem.Body
+
+            ''' <summary>下書きとして保存：メールフォルダへ書き出す</summary>
+            Public Sub Save() Implements MailItem.Save
+                AxMSMAPI.MailBox.Write([To], CC, BCC, Subject, Body)
+            End Sub
+        End Class
 
     End Class
 

@@ -1,7 +1,8 @@
 #!/bin/bash
 # Stand-in for the SQL Server: starts Debian's PostgreSQL 15 cluster (listens on 127.0.0.1:5432, Debian
 # default), creates role and database labelprint (password labelprint) and, when it created the database,
-# loads stubs/sqlserver-compat.sql (as postgres), db/schema.sql and db/data.sql (as labelprint) into it.
+# loads stubs/sqlserver-compat.sql (as postgres), db/schema.sql, db/data.sql and the center stand-in's store
+# stubs/center-server.sql (as labelprint) into it.
 # Safe to run again; exits non-zero on failure.
 set -euo pipefail
 root="$(cd "$(dirname "$0")/.." && pwd)"
@@ -26,7 +27,7 @@ SQL
 if [ -z "$(echo "SELECT 1 FROM pg_database WHERE datname = 'labelprint'" | pg -d postgres -tA)" ]; then
   echo "CREATE DATABASE labelprint OWNER labelprint ENCODING 'UTF8' TEMPLATE template0" | pg -d postgres
   if ! { echo 'SET client_min_messages = warning;'; cat "$root/stubs/sqlserver-compat.sql"; echo 'SET ROLE labelprint;'
-         cat "$root/db/schema.sql" "$root/db/data.sql"; } | pg -d labelprint -1; then
+         cat "$root/db/schema.sql" "$root/db/data.sql" "$root/stubs/center-server.sql"; } | pg -d labelprint -1; then
     echo "DROP DATABASE labelprint" | pg -d postgres
     echo "start-db.sh: loading the database failed" >&2
     exit 1

@@ -89,4 +89,28 @@ Public Class ListTests
         Assert.Equal("選択件数：0", selected.Text)
     End Sub
 
+    <Fact>
+    Public Sub Job2_TextFiltersKeepQuotesAsText()
+        AddShipment("K0001", "T0001", "O'Brien")
+        AddShipment("K0002", "T0002")
+        Dim frm As DeliveryLabelForm = OpenList()
+        Ctl(Of CheckBoxEx)(frm, "chkTodokeKbn").Checked = True
+        Ctl(Of EditText)(frm, "txtKOKYAKU_NM").Text = "O'B"
+        Ctl(Of Button)(frm, "btnSearch").PerformClick()
+        Assert.Equal("表示件数：1", Ctl(Of Label)(frm, "lblRowCnt").Text)
+        Assert.Equal("K0001", Ctl(Of FlexGridEx)(frm, "frgGrid")(1, "kanri_no"))
+    End Sub
+
+    <Fact>
+    Public Sub Settings_InitializeAnswersFalseWithoutSettingsFile()
+        Dim file As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Configuration", "Settings.XML")
+        IO.File.Move(file, file & ".bak")
+        Try
+            Assert.False(jp.pelrora.LabelPrintClient.Z01I01V01.Configuration.SystemContext.Initialize())
+        Finally
+            IO.File.Move(file & ".bak", file)
+        End Try
+        Assert.True(jp.pelrora.LabelPrintClient.Z01I01V01.Configuration.SystemContext.Initialize())
+    End Sub
+
 End Class

@@ -27,9 +27,11 @@ Public MustInherit Class UiTest
     Protected Sub New()
         SystemContext.Initialize()
         For Each table As String In {"T070DpcPlnTrxHer_1", "T070DpcPlnTrxHer_2", "T070DpcPlnTrxHer_3", "T070DpcPlnTrxBDw",
-                                     "T070XclCtl", "T070WrkToggleState", "T070WrkColumnState", "T070WrkTblFwdDat"}
+                                     "T070XclCtl", "T070WrkToggleState", "T070WrkColumnState", "T070WrkTblFwdDat",
+                                     "center_renkei", "center_kari_hikiuke", "center_haitatsu"}
             Exec("DELETE FROM " & table)
         Next
+        Exec("UPDATE T070MemberDic SET env_kbn = '1'")
         AddHandler m_Timer.Tick, AddressOf WatchDialogs
         m_Timer.Start()
     End Sub
@@ -44,9 +46,9 @@ Public MustInherit Class UiTest
 
 #Region "画面"
     ''' <summary>
-    ''' 一覧画面を開く（起動モード Nothing：引数なしのコンストラクタ、それ以外：サインイン代替と同じセッション）。
+    ''' 一覧画面を開く（起動モード Nothing：引数なしのコンストラクタ、それ以外：サインイン代替と同じセッション、利用者は argUser）。
     ''' </summary>
-    Protected Function OpenList(Optional ByVal argMode As String = Nothing) As DeliveryLabelForm
+    Protected Function OpenList(Optional ByVal argMode As String = Nothing, Optional ByVal argUser As String = "144") As DeliveryLabelForm
         Dim frm As DeliveryLabelForm
         If argMode Is Nothing Then
             frm = New DeliveryLabelForm()
@@ -54,7 +56,7 @@ Public MustInherit Class UiTest
             SystemContext.ComMemberID = "001     "
             SystemContext.ComPcID = "001 "
             SystemContext.LoginGroupID = "001".PadRight(30)
-            SystemContext.LoginUserID = "144".PadRight(30)
+            SystemContext.LoginUserID = argUser.PadRight(30)
             frm = New DeliveryLabelForm(argMode)
         End If
         m_Forms.Add(frm)
@@ -129,7 +131,9 @@ Public MustInherit Class UiTest
                 frm.DialogResult = If(Answers.Count > 0, Answers.Dequeue(), DialogResult.OK)
             Else
                 Dialogs.Add(frm)
-                If OnDialog Is Nothing Then frm.Close() Else OnDialog(frm)
+                ' タイマーの処理の外で動かす（中で開いたメッセージボックスにもタイマーが答えられるように）
+                Dim target As Form = frm
+                If OnDialog Is Nothing Then frm.Close() Else frm.BeginInvoke(New Action(Sub() OnDialog(target)))
             End If
         Next
     End Sub

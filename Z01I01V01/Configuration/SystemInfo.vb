@@ -32,6 +32,12 @@ Namespace Configuration
         ''' <summary>ゆうパック新規登録時の入力区分</summary>
         Public Property EntryType_Yupack As String
 
+        ''' <summary>印刷したページを書き出すフォルダ（プリンターの代替。相対パスはアプリケーションフォルダから）</summary>
+        Public Property PrintFolder As String
+
+        ''' <summary>保存・送信したメールを書き出すフォルダ（メールクライアントの代替。相対パスはアプリケーションフォルダから）</summary>
+        Public Property MailFolder As String
+
     End Class
 
 End Namespace

@@ -33,6 +33,18 @@ Namespace Controls
         Public Property CanCustomilze As Boolean
 
         ''' <summary>
+        ''' チェック状態（.NET と同じく CheckState 経由で設定し、CheckStateChanged も起こす。Mono の CheckBox は Checked の設定では起こさない）
+        ''' </summary>
+        Public Shadows Property Checked As Boolean
+            Get
+                Return MyBase.Checked
+            End Get
+            Set(ByVal value As Boolean)
+                CheckState = If(value, Windows.Forms.CheckState.Checked, Windows.Forms.CheckState.Unchecked)
+            End Set
+        End Property
+
+        ''' <summary>
         ''' 値（チェック状態）
         ''' </summary>
         Public Property Value As Object

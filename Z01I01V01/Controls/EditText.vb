@@ -116,6 +116,20 @@ Namespace Controls
             If Not m_BgColor.IsEmpty Then BackColor = m_BgColor
             MyBase.OnLeave(e)
         End Sub
+
+        ''' <summary>
+        ''' 文字入力時：Tag に文字種（9 数字、A 英大文字、a 英小文字、S 記号）があれば、それ以外の文字は受け付けない。
+        ''' </summary>
+        Protected Overrides Sub OnKeyPress(ByVal e As KeyPressEventArgs)
+            Dim kinds As String = TryCast(Tag, String)
+            Dim c As Char = e.KeyChar
+            If Not String.IsNullOrEmpty(kinds) AndAlso Not Char.IsControl(c) AndAlso Not (
+                (kinds.Contains("9") AndAlso c >= "0"c AndAlso c <= "9"c) OrElse
+                (kinds.Contains("A") AndAlso c >= "A"c AndAlso c <= "Z"c) OrElse
+                (kinds.Contains("a") AndAlso c >= "a"c AndAlso c <= "z"c) OrElse
+                (kinds.Contains("S") AndAlso c > " "c AndAlso c <= "~"c AndAlso Not Char.IsLetterOrDigit(c))) Then e.Handled = True
+            MyBase.OnKeyPress(e)
+        End Sub
 #End Region
 
 #Region "ISupportInitialize"

@@ -123,6 +123,18 @@ Namespace Controls
             Redraw = True
             OnAfterSelChange(New C1.Win.C1FlexGrid.RangeEventArgs())
         End Sub
+
+        ''' <summary>
+        ''' 編集不可（ゴミ箱表示）でもデータ行の「選択」はクリックで切り替え、AfterEdit を発生させる（対象行を選ぶため）。
+        ''' </summary>
+        Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
+            MyBase.OnMouseDown(e)
+            Dim ht As C1.Win.C1FlexGrid.HitTestInfo = HitTest(e.X, e.Y)
+            If AllowEditing OrElse e.Button <> MouseButtons.Left OrElse ht.Row < Rows.Fixed OrElse Cols(SELECT_COL) Is Nothing OrElse
+               ht.Column <> Cols(SELECT_COL).Index Then Return
+            Me(ht.Row, SELECT_COL) = Not IsChecked(Me(ht.Row, SELECT_COL))
+            OnAfterEdit(New C1.Win.C1FlexGrid.RowColEventArgs(ht.Row, ht.Column))
+        End Sub
 #End Region
 
 #Region "内部処理"

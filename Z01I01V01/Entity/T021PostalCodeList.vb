@@ -14,6 +14,13 @@ Namespace Entity
             Return Query("SELECT * FROM T021PostalCodeList WHERE replace(zip, '-', '') = replace(:zip, '-', '')",
                          "zip", If(argZip, String.Empty).Trim)
         End Function
+
+        ''' <summary>
+        ''' 全行を取得します（住所検索エンジンの辞書。AdrNam = 住所名称、JisCod = JIS 住所コード 11 桁）。
+        ''' </summary>
+        Public Shared Function SelectAll() As DataTable
+            Return Query("SELECT zip, BEsPrvMilBoxDiv, coalesce(AdrNam, '') AS AdrNam, coalesce(JisCod, '') AS JisCod FROM T021PostalCodeList")
+        End Function
 #End Region
 
     End Class

@@ -129,10 +129,10 @@ Namespace Entity
         End Function
 
         ''' <summary>
-        ''' 代引まとめ精算ファイルのデータ行で、追跡番号の送り状のまとめ精算情報を更新します。
+        ''' 代引まとめ精算ファイルのデータ行で、社内シーケンス（管理番号）の送り状のまとめ精算情報を更新します。
         ''' </summary>
         ''' <param name="argDataAccess">データアクセス（トランザクション中）</param>
-        ''' <param name="arg1">追跡番号</param>
+        ''' <param name="arg1">社内シーケンス（管理番号）</param>
         ''' <param name="argSokinDate">送金日（まとめ入金日）</param>
         ''' <param name="arg3">書込日</param>
         ''' <param name="argBukkySousaKbn">物件操作区分（まとめ決済種別）</param>
@@ -150,10 +150,10 @@ Namespace Entity
         End Function
 
         ''' <summary>
-        ''' 決済日データ（43項目）の行で、追跡番号の送り状のまとめ決済情報を更新します。
+        ''' 決済日データ（43項目）の行で、社内シーケンス（管理番号）の送り状のまとめ決済情報を更新します。
         ''' </summary>
         ''' <param name="argDataAccess">データアクセス（トランザクション中）</param>
-        ''' <param name="arg1">追跡番号</param>
+        ''' <param name="arg1">社内シーケンス（管理番号）</param>
         ''' <param name="arg2">決済日（経理日）</param>
         ''' <param name="arg3">書込日</param>
         ''' <param name="arg4">まとめ決済種別</param>
@@ -168,14 +168,14 @@ Namespace Entity
         End Function
 
         ''' <summary>
-        ''' ログイン中の会員・グループで追跡番号が一致する送り状のヘッダー③を更新します。
+        ''' ログイン中の会員・グループで管理番号が一致する送り状のヘッダー③を更新します。
         ''' </summary>
-        Private Shared Function UpdateMatome(ByVal argDataAccess As DataAccess, ByVal argTsuisekiNo As String, ByVal argSet As String,
+        ''' <remarks>取込画面は管理番号の全範囲をロックし、「該当社内シーケンスのレコード更新により取り込み」を行う。</remarks>
+        Private Shared Function UpdateMatome(ByVal argDataAccess As DataAccess, ByVal argKanriNo As String, ByVal argSet As String,
                                              ByVal ParamArray argParams() As Object) As Boolean
             Execute(argDataAccess, "UPDATE T070DpcPlnTrxHer_3 SET " & argSet & ", koshin_ymd = CURRENT_TIMESTAMP" &
-                    " WHERE com_member_id = :com_member_id AND login_group_id = :login_group_id AND EXISTS (SELECT 1 FROM" &
-                    " T070DpcPlnTrxHer_1 h1 WHERE " & JoinKeys("h1", "T070DpcPlnTrxHer_3", KEYS) & " AND h1.tsuiseki_no = :tsuiseki_no)",
-                    SessionParams(argParams.Concat({"tsuiseki_no", If(argTsuisekiNo, String.Empty).Trim}).ToArray))
+                    " WHERE com_member_id = :com_member_id AND login_group_id = :login_group_id AND kanri_no = :kanri_no",
+                    SessionParams(argParams.Concat({"kanri_no", If(argKanriNo, String.Empty).Trim}).ToArray))
             Return True
         End Function
 

@@ -15,6 +15,9 @@ Namespace Entity
         ''' <summary>同じプログラムID・処理区分で範囲が重なる行の条件</summary>
         Private Const OVERLAP As String = "pg_id = :pg_id AND lock_kbn = :lock_kbn AND key_from <= :key_to AND key_to >= :key_from"
 
+        ''' <summary>この実行（プロセス）が取ったロック（プログラムID・処理区分・開始キー）</summary>
+        Private Shared ReadOnly m_Held As New List(Of String())
+
 #Region " メソッド "
         ''' <summary>
         ''' キー範囲をロックします。
@@ -37,6 +40,7 @@ Namespace Entity
                     If Execute(da, "INSERT INTO T070XclCtl (pg_id, lock_kbn, lock_mode, key_from, key_to, machine_id, login_user_id, lock_ymd)" &
                                " SELECT :pg_id, :lock_kbn, :lock_mode, :key_from, :key_to, :machine_id, :login_user_id, CURRENT_TIMESTAMP" &
                                " WHERE NOT EXISTS (SELECT 1 FROM T070XclCtl WHERE " & OVERLAP & ")", params) > 0 Then
+                        m_Held.Add({argProgramId, argLockKbn, argKeyFrom})
                         Return True
                     End If
                     Dim holder As DataTable = QueryWith(da, "SELECT machine_id, login_user_id FROM T070XclCtl WHERE " & OVERLAP &
@@ -55,7 +59,7 @@ Namespace Entity
         End Function
 
         ''' <summary>
-        ''' この端末・利用者のロック（プログラムID・処理区分）を解除します。
+        ''' この実行が取ったロック（プログラムID・処理区分）を解除します。ほかの実行のロックは残します。
         ''' </summary>
         ''' <param name="argProgramId">プログラムID</param>
         ''' <param name="argLockKbn">処理区分</param>
@@ -65,10 +69,11 @@ Namespace Entity
             argMessage = String.Empty
             Try
                 Using da As DataAccess = DataAccess.GetInstance
-                    Execute(da, "DELETE FROM T070XclCtl WHERE pg_id = :pg_id AND lock_kbn = :lock_kbn" &
-                            " AND machine_id = :machine_id AND login_user_id = :login_user_id",
-                            "pg_id", argProgramId, "lock_kbn", argLockKbn,
-                            "machine_id", SystemContext.MachineId, "login_user_id", SystemContext.LoginUserID)
+                    For Each held As String() In m_Held.Where(Function(h) h(0) = argProgramId AndAlso h(1) = argLockKbn).ToList
+                        Execute(da, "DELETE FROM T070XclCtl WHERE pg_id = :pg_id AND lock_kbn = :lock_kbn AND key_from = :key_from",
+                                "pg_id", held(0), "lock_kbn", held(1), "key_from", held(2))
+                        m_Held.Remove(held)
+                    Next
                 End Using
                 Return True
             Catch ex As Exception
