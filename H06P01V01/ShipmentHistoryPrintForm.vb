@@ -34,13 +34,7 @@ Public Class ShipmentHistoryPrintForm
         Text = "発送履歴印刷"
         Size = New Size(900, 500)
         StartPosition = FormStartPosition.CenterParent
-        grdList = New DataGridView With {.Name = "grdList", .Dock = DockStyle.Fill, .ReadOnly = True, .AllowUserToAddRows = False,
-                                         .AutoGenerateColumns = False, .RowHeadersVisible = False}
-        For i As Integer = 0 To m_Columns.GetLength(0) - 1
-            grdList.Columns.Add(New DataGridViewTextBoxColumn With {
-                .Name = m_Columns(i, 0), .DataPropertyName = m_Columns(i, 0), .HeaderText = m_Columns(i, 1), .Width = CInt(m_Columns(i, 2))})
-        Next
-        grdList.DataSource = T070DpcPlnTrxHer.GetFwdShipmentData(PROCESS_ID)
+        grdList = ReportPrinter.CreateList(m_Columns, T070DpcPlnTrxHer.GetFwdShipmentData(PROCESS_ID))
         btnPrint = New Button With {.Name = "btnPrint", .Text = "印刷", .Dock = DockStyle.Bottom, .Height = 32}
         Controls.Add(grdList)
         Controls.Add(btnPrint)
