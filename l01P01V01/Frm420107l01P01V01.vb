@@ -1,11 +1,10 @@
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.Entity
-Imports jp.pelrora.LabelPrintClient.Z01I01V01.Utility
 
 ''' <summary>
 ''' 帳票印刷画面（渡された管理番号の送り状を一覧表にして印刷する）
 ''' </summary>
 Public Class Frm420107l01P01V01
-    Inherits Form
+    Inherits jp.pelrora.LabelPrintClient.Z01I01V01.ReportListForm
 
 #Region "定数"
     ''' <summary>帳票名</summary>
@@ -17,36 +16,13 @@ Public Class Frm420107l01P01V01
         {"todoke_kokyaku1_nm", "お届け先名", "150"}, {"todoke_kokyaku_tel", "電話番号", "100"}}
 #End Region
 
-#Region "メンバ"
-    ''' <summary>印刷対象の一覧</summary>
-    Private WithEvents grdList As DataGridView
-    ''' <summary>印刷ボタン</summary>
-    Private WithEvents btnPrint As Button
-#End Region
-
     ''' <summary>
     ''' コンストラクタ
     ''' </summary>
     ''' <param name="argKanriNoList">印刷対象の管理番号</param>
     ''' <param name="argProgramId">呼出元プログラムID</param>
     Public Sub New(ByVal argKanriNoList As List(Of String), ByVal argProgramId As String)
-        Text = "帳票印刷"
-        Size = New Size(900, 500)
-        StartPosition = FormStartPosition.CenterParent
-        grdList = ReportPrinter.CreateList(m_Columns, T070DpcPlnTrxHer.GetShipmentData(argKanriNoList))
-        btnPrint = New Button With {.Name = "btnPrint", .Text = "印刷", .Dock = DockStyle.Bottom, .Height = 32}
-        Controls.Add(grdList)
-        Controls.Add(btnPrint)
+        MyBase.New("帳票印刷", REPORT_NM, m_Columns, T070DpcPlnTrxHer.GetShipmentData(argKanriNoList))
     End Sub
-
-#Region "イベント"
-    ''' <summary>
-    ''' 印刷ボタン：一覧を帳票として印刷して閉じる。
-    ''' </summary>
-    Private Sub btnPrint_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnPrint.Click
-        ReportPrinter.PrintGrid(REPORT_NM, grdList)
-        DialogResult = DialogResult.OK
-    End Sub
-#End Region
 
 End Class

@@ -64,22 +64,6 @@ Namespace Utility
             Next
         End Sub
 
-        ''' <summary>
-        ''' 印刷対象の一覧（読み取り専用のグリッド）を作ります。
-        ''' </summary>
-        ''' <param name="argColumns">列（列名, 見出し, 幅）</param>
-        ''' <param name="argData">表示するデータ</param>
-        Public Shared Function CreateList(ByVal argColumns(,) As String, ByVal argData As DataTable) As DataGridView
-            Dim grid As New DataGridView With {.Name = "grdList", .Dock = DockStyle.Fill, .ReadOnly = True, .AllowUserToAddRows = False,
-                                               .AutoGenerateColumns = False, .RowHeadersVisible = False}
-            For i As Integer = 0 To argColumns.GetLength(0) - 1
-                grid.Columns.Add(New DataGridViewTextBoxColumn With {
-                    .Name = argColumns(i, 0), .DataPropertyName = argColumns(i, 0), .HeaderText = argColumns(i, 1), .Width = CInt(argColumns(i, 2))})
-            Next
-            grid.DataSource = argData
-            Return grid
-        End Function
-
     End Class
 
 End Namespace
