@@ -8,7 +8,6 @@ Namespace Controls
         Implements IControlEx, System.ComponentModel.ISupportInitialize
 
         Private m_BgColor As Color = Color.Empty
-        Private m_FocusColor As Color = Color.Empty
 
 #Region "プロパティ"
         ''' <summary>
@@ -63,14 +62,7 @@ Namespace Controls
         ''' <summary>
         ''' フォーカス時の背景色
         ''' </summary>
-        Public Property FocusColor As Color
-            Get
-                Return m_FocusColor
-            End Get
-            Set(ByVal value As Color)
-                m_FocusColor = value
-            End Set
-        End Property
+        Public Property FocusColor As Color = Color.Empty
 
         ''' <summary>
         ''' フォーカス取得時に全選択するか
@@ -103,7 +95,7 @@ Namespace Controls
         ''' フォーカス取得時：背景色を切り替え、全選択する。
         ''' </summary>
         Protected Overrides Sub OnEnter(ByVal e As EventArgs)
-            If Not m_FocusColor.IsEmpty Then BackColor = m_FocusColor
+            If Not FocusColor.IsEmpty Then BackColor = FocusColor
             If HighLightText Then SelectAll()
             MyBase.OnEnter(e)
         End Sub

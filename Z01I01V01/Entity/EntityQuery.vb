@@ -69,6 +69,22 @@ Namespace Entity
             End Using
         End Function
 
+        ''' <summary>
+        ''' 1つの接続のトランザクションで処理を行い、例外のときは取り消して投げ直します。
+        ''' </summary>
+        Friend Sub InTransaction(ByVal argWork As Action(Of DataAccess))
+            Using da As DataAccess = DataAccess.GetInstance
+                da.BeginTransaction()
+                Try
+                    argWork(da)
+                    da.Commit()
+                Catch
+                    da.Rollback()
+                    Throw
+                End Try
+            End Using
+        End Sub
+
         Private Function Prepare(ByVal argDataAccess As DataAccess, ByVal argSql As String, ByVal argParams() As Object) As PreparedQuery
             Dim prdQuery As PreparedQuery = argDataAccess.CreatePreparedQuery(argSql)
             For i As Integer = 0 To argParams.Length - 2 Step 2

@@ -47,9 +47,8 @@ Namespace Entity
         Public Shared Function InsertPlanData(ByVal argRows As List(Of Dictionary(Of String, Object))) As List(Of String)
             Dim stamp As String = DateTime.Now.ToString("yyyyMMddHHmmssfff")
             Dim kanriNoList As New List(Of String)
-            Using da As DataAccess = DataAccess.GetInstance
-                da.BeginTransaction()
-                Try
+            InTransaction(
+                Sub(da)
                     For Each row As Dictionary(Of String, Object) In argRows
                         Dim values As New Dictionary(Of String, Object)(row)
                         values("kanri_no") = stamp & (kanriNoList.Count + 1).ToString("0000")
@@ -62,12 +61,7 @@ Namespace Entity
                         Next
                         kanriNoList.Add(CStr(values("kanri_no")))
                     Next
-                    da.Commit()
-                Catch
-                    da.Rollback()
-                    Throw
-                End Try
-            End Using
+                End Sub)
             Return kanriNoList
         End Function
 #End Region

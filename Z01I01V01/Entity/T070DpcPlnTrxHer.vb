@@ -198,9 +198,8 @@ Namespace Entity
                             ByVal argCopyCount As Integer, ByVal argStartMode As Integer)
             Dim stamp As String = DateTime.Now.ToString("yyyyMMddHHmmssfff")
             Dim seq As Integer = 0
-            Using da As DataAccess = DataAccess.GetInstance
-                da.BeginTransaction()
-                Try
+            InTransaction(
+                Sub(da)
                     For Each kanriNo As String In argKanriNoList
                         For i As Integer = 1 To argCopyCount
                             seq += 1
@@ -209,12 +208,7 @@ Namespace Entity
                             Next
                         Next
                     Next
-                    da.Commit()
-                Catch
-                    da.Rollback()
-                    Throw
-                End Try
-            End Using
+                End Sub)
         End Sub
 
         ''' <summary>

@@ -1,5 +1,3 @@
-Imports Byd.Connection
-
 Namespace Entity
 
     ''' <summary>
@@ -16,17 +14,9 @@ Namespace Entity
         ''' <param name="argGridName">グリッド名</param>
         ''' <returns>col_name, col_order, visible_flg</returns>
         Public Shared Function GetColumnState(ByVal argFormName As String, ByVal argGridName As String) As DataTable
-            Dim dt As New DataTable
-            Using da As DataAccess = DataAccess.GetInstance()
-                Using query As PreparedQuery = da.CreatePreparedQuery(
-                    "SELECT col_name, col_order, visible_flg FROM T070WrkColumnState" &
-                    " WHERE form_name = :form_name AND grid_name = :grid_name ORDER BY col_order")
-                    query.SetString("form_name", argFormName)
-                    query.SetString("grid_name", argGridName)
-                    query.Fill(dt)
-                End Using
-            End Using
-            Return dt
+            Return Query("SELECT col_name, col_order, visible_flg FROM T070WrkColumnState" &
+                         " WHERE form_name = :form_name AND grid_name = :grid_name ORDER BY col_order",
+                         "form_name", argFormName, "grid_name", argGridName)
         End Function
 
         ''' <summary>
@@ -36,33 +26,17 @@ Namespace Entity
         ''' <param name="argGridName">グリッド名</param>
         ''' <param name="argState">col_name, col_order, visible_flg の表</param>
         Public Shared Sub SaveColumnState(ByVal argFormName As String, ByVal argGridName As String, ByVal argState As DataTable)
-            Using da As DataAccess = DataAccess.GetInstance()
-                da.BeginTransaction()
-                Try
-                    Using query As PreparedQuery = da.CreatePreparedQuery(
-                        "DELETE FROM T070WrkColumnState WHERE form_name = :form_name AND grid_name = :grid_name")
-                        query.SetString("form_name", argFormName)
-                        query.SetString("grid_name", argGridName)
-                        query.ExecuteNoQuery()
-                    End Using
+            InTransaction(
+                Sub(da)
+                    Execute(da, "DELETE FROM T070WrkColumnState WHERE form_name = :form_name AND grid_name = :grid_name",
+                            "form_name", argFormName, "grid_name", argGridName)
                     For Each row As DataRow In argState.Rows
-                        Using query As PreparedQuery = da.CreatePreparedQuery(
-                            "INSERT INTO T070WrkColumnState (form_name, grid_name, col_name, col_order, visible_flg)" &
-                            " VALUES (:form_name, :grid_name, :col_name, :col_order, :visible_flg)")
-                            query.SetString("form_name", argFormName)
-                            query.SetString("grid_name", argGridName)
-                            query.SetString("col_name", row("col_name").ToString())
-                            query.SetInt("col_order", CInt(row("col_order")))
-                            query.SetString("visible_flg", row("visible_flg").ToString())
-                            query.ExecuteNoQuery()
-                        End Using
+                        Execute(da, "INSERT INTO T070WrkColumnState (form_name, grid_name, col_name, col_order, visible_flg)" &
+                                " VALUES (:form_name, :grid_name, :col_name, :col_order, :visible_flg)",
+                                "form_name", argFormName, "grid_name", argGridName, "col_name", row("col_name").ToString(),
+                                "col_order", CInt(row("col_order")), "visible_flg", row("visible_flg").ToString())
                     Next
-                    da.Commit()
-                Catch
-                    da.Rollback()
-                    Throw
-                End Try
-            End Using
+                End Sub)
         End Sub
 #End Region
 
