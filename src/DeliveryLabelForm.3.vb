@@ -78,8 +78,8 @@ Partial Public Class DeliveryLabelForm
                 ' login user ID, in that order. This is the same layout the row filters in
                 ' InitializeForm build, so for example member M01, PC P1 and user U1 give
                 ' "M01,P1,U1".
-                If com_value.Split(CChar(","))(0).Equals(SystemContext.ComMemberID) Then
-                    If com_value.Split(CChar(","))(1).Equals(SystemContext.ComPcID) Then
+                If com_value.Split(CChar(","))(0).Equals(SystemContext.ComMemberID.Trim) Then
+                    If com_value.Split(CChar(","))(1).Equals(SystemContext.ComPcID.Trim) Then
                         If com_value.Split(CChar(","))(2).Equals(SystemContext.LoginUserID.Trim) Then
                             SyukaSakiUser = True
                             ' The first matching row is enough. Exit Sub leaves the constructor,

@@ -119,6 +119,7 @@ Partial Public Class DeliveryLabelForm
                 ' -->Add start 2013/02/08
                 SetButtonEnable("お届け先情報登録", True)
                 ' <--Add end 2013/02/08
+                SetButtonEnable("集約処理", True)
 
             Else
                 ' -->Add start 2013/02/08
@@ -148,6 +149,7 @@ Partial Public Class DeliveryLabelForm
                 ' -->Add start 2013/02/08
                 SetButtonEnable("お届け先情報登録", False)
                 ' <--Add end 2013/02/08
+                SetButtonEnable("集約処理", False)
 
             End If
 
@@ -184,8 +186,7 @@ Partial Public Class DeliveryLabelForm
         '選択件数でアクティベートを切り替える
         If Me.frgGrid.GetSelectCount > 0 Then
 
-            ' This block mirrors the one in frgGrid_AfterEdit, except that 集約処理 is toggled only
-            ' here. Change both blocks together.
+            ' This block mirrors the one in frgGrid_AfterEdit. Change both blocks together.
             If CType(chkGomi, CheckBox).Checked Then
                 SetButtonEnable("元に戻す", True)
             End If

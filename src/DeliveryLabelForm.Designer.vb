@@ -943,7 +943,7 @@ Partial Class DeliveryLabelForm
         Me.CustomerZipInput.BgColor = System.Drawing.Color.White
         Me.CustomerZipInput.CanCustomilze = True
         Me.CustomerZipInput.FocusColor = System.Drawing.Color.LightBlue
-        Me.CustomerZipInput.Group = CType(0, Short)
+        Me.CustomerZipInput.Group = CType(1, Short)
         Me.CustomerZipInput.GuideText = Nothing
         Me.CustomerZipInput.HighLightText = True
         Me.CustomerZipInput.IsRequired = False

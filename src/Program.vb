@@ -1,4 +1,5 @@
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.Configuration
+Imports jp.pelrora.LabelPrintClient.Z01I01V01.Entity
 
 ''' <summary>
 ''' 起動処理（メニューのサインイン代替）
@@ -21,6 +22,8 @@ Public Module Program
             SystemContext.ComPcID = args(2).PadRight(4)
             SystemContext.LoginGroupID = args(3).PadRight(30)
             SystemContext.LoginUserID = args(4).PadRight(30)
+            Dim user As DataRow = T070UsrLinMst.FindByPrimaryKey()
+            If user IsNot Nothing Then SystemContext.LoginUserNM = user("login_user_name").ToString()
             frm = New DeliveryLabelForm(args(0))
         End If
         Application.Run(frm)

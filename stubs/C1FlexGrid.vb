@@ -518,6 +518,7 @@ Namespace C1.Win.C1FlexGrid
                 BindColumns()
                 SyncRows()
                 m_VScroll.Value = 0 : m_HScroll.Value = 0
+                OnAfterSelChange(New RangeEventArgs)
             End Set
         End Property
 #End Region

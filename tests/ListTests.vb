@@ -18,6 +18,21 @@ Public Class ListTests
         Assert.Equal("144", users.Value)
         Assert.Equal("表示件数：1", Ctl(Of Label)(frm, "lblRowCnt").Text)
         Assert.Equal("T0001", Ctl(Of FlexGridEx)(frm, "frgGrid")(1, "tsuiseki_no"))
+        ' 見出しが2行のボタンは2行とも見える高さ
+        Assert.True(Bar(frm, "配達状況@1照会").Height >= 40)
+    End Sub
+
+    <Fact>
+    Public Sub Job1_DestinationUserGetsTheOriginListAndButtons()
+        Exec("INSERT INTO T070MemberHndlngPlcLnkageDic (com_member_id, com_pc_id, login_user_id, syu_com_member_id, syu_com_pc_id," &
+             " syu_login_user_id, apl_stt_ymd, apl_tmt_ymd) VALUES ('001', '001', '144', '002', '001', '200', 20000101, 29991231)")
+        Try
+            Dim frm As DeliveryLabelForm = OpenList("0")
+            Assert.Equal(2, Ctl(Of ComboBox)(frm, "cmbMoto_commember_id").Items.Count)
+            Assert.False(Bar(frm, "お届け先グループ一覧").Enabled)
+        Finally
+            Exec("DELETE FROM T070MemberHndlngPlcLnkageDic WHERE syu_com_member_id = '002'")
+        End Try
     End Sub
 
     <Theory>
@@ -42,9 +57,12 @@ Public Class ListTests
         Assert.Equal("表示件数：1", Ctl(Of Label)(frm, "lblRowCnt").Text)
         Assert.Equal("K0002", grid(1, "kanri_no"))
         Assert.Empty(Messages)
+        ClickCell(grid, 1, grid.Cols("選択").Index)
         Ctl(Of EditText)(frm, "txtTSUISEKI_NO").Text = "T9"
         Ctl(Of Button)(frm, "btnSearch").PerformClick()
         Assert.Equal("表示件数：0", Ctl(Of Label)(frm, "lblRowCnt").Text)
+        Assert.Equal("選択件数：0", Ctl(Of Label)(frm, "lblSelectedCnt").Text)
+        Assert.False(Bar(frm, "ゴミ箱へ").Enabled)
         Assert.Equal({"該当するデータがありません。"}, Messages)
     End Sub
 
@@ -53,10 +71,12 @@ Public Class ListTests
         Dim frm As DeliveryLabelForm = OpenList()
         Ctl(Of EditText)(frm, "txtTSUISEKI_NO").Text = "T0002"
         Ctl(Of DropDown)(frm, "cmbHIDUKE_KBN").Text = "出荷期限日"
+        Ctl(Of MaskedEditText)(frm, "txtKOKYAKU_ZIP").Text = "100-0013"
         Ctl(Of CheckBoxEx)(frm, "chkGomi").Checked = True
         Ctl(Of RadioButtonEx)(frm, "rdoEnablkhikiuke_sagyo_ymd_1").Checked = True
         Ctl(Of Button)(frm, "btnClear").PerformClick()
         Assert.Equal(String.Empty, Ctl(Of EditText)(frm, "txtTSUISEKI_NO").Text)
+        Assert.Equal(String.Empty, Ctl(Of MaskedEditText)(frm, "txtKOKYAKU_ZIP").Text)
         Assert.Equal("発送予定日", Ctl(Of DropDown)(frm, "cmbHIDUKE_KBN").Text)
         Assert.False(Ctl(Of CheckBoxEx)(frm, "chkGomi").Checked)
         Assert.True(Ctl(Of RadioButtonEx)(frm, "rdoEnablkhikiuke_sagyo_ymd_0").Checked)
@@ -75,10 +95,12 @@ Public Class ListTests
         Assert.Equal("選択件数：1", selected.Text)
         Assert.True(Bar(frm, "ゴミ箱へ").Enabled)
         Assert.True(Bar(frm, "送り状再印刷").Enabled)
+        Assert.True(Bar(frm, "集約処理").Enabled)
 
         ClickCell(grid, 1, grid.Cols("選択").Index)
         Assert.Equal("選択件数：0", selected.Text)
         Assert.False(Bar(frm, "ゴミ箱へ").Enabled)
+        Assert.False(Bar(frm, "集約処理").Enabled)
 
         SendKey(frm, Keys.Control Or Keys.A)
         Assert.True(Ctl(Of CheckBox)(frm, "chkAll").Checked)

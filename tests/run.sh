@@ -2,7 +2,7 @@
 # Builds everything and runs the xunit tests under Mono and Xvfb (the database stand-in must be running).
 set -euo pipefail
 cd "$(dirname "$0")/.."
-export MONO_IOMAP=all
+export MONO_IOMAP=all LANG=ja_JP.UTF-8
 dotnet build tests/LabelPrintClient.Tests.vbproj -nologo -v q
 set +e
 xvfb-run -a mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net452/xunit.console.exe \

@@ -21,7 +21,7 @@ Namespace Forms
         ''' <summary>タイトル帯の高さ</summary>
         Private Const TITLE_HEIGHT As Integer = 33
         ''' <summary>ファンクションバー１段の高さ</summary>
-        Private Const BAR_ROW_HEIGHT As Integer = 40
+        Private Const BAR_ROW_HEIGHT As Integer = 44
 
         ''' <summary>画面項目（Initialize で登録する）</summary>
         Protected m_Controls As New List(Of IControlEx)
