@@ -31,7 +31,7 @@ Public Class MainForm
         Text = "送り状入力"
         Size = New Size(460, 230)
         StartPosition = FormStartPosition.CenterParent
-        Dim panel As New TableLayoutPanel With {.Dock = DockStyle.Fill, .ColumnCount = 2}
+        Dim panel As New TableLayoutPanel With {.Dock = DockStyle.Top, .AutoSize = True, .ColumnCount = 2}
         For i As Integer = 0 To m_Items.GetLength(0) - 1
             Dim txt As New EditText With {.Name = m_Items(i, 0), .GuideText = m_Items(i, 1), .IsRequired = (m_Items(i, 2) = "1"), .Width = 300}
             panel.Controls.Add(New Label With {.Text = m_Items(i, 1), .AutoSize = True, .Anchor = AnchorStyles.Left})

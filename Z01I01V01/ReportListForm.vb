@@ -18,7 +18,7 @@ Public Class ReportListForm
     ''' </summary>
     ''' <param name="argTitle">画面タイトル</param>
     ''' <param name="argReportName">帳票名</param>
-    ''' <param name="argColumns">一覧の列（列名, 見出し, 幅）</param>
+    ''' <param name="argColumns">一覧の列（列名, 見出し, 最小幅。値が入る幅まで広げる）</param>
     ''' <param name="argData">印刷対象のデータ</param>
     Public Sub New(ByVal argTitle As String, ByVal argReportName As String, ByVal argColumns(,) As String, ByVal argData As DataTable)
         m_ReportName = argReportName
@@ -28,8 +28,11 @@ Public Class ReportListForm
         grdList = New DataGridView With {.Name = "grdList", .Dock = DockStyle.Fill, .ReadOnly = True, .AllowUserToAddRows = False,
                                          .AutoGenerateColumns = False, .RowHeadersVisible = False}
         For i As Integer = 0 To argColumns.GetLength(0) - 1
+            Dim name As String = argColumns(i, 0)
+            Dim width As Integer = argData.Rows.Cast(Of DataRow)().Select(
+                Function(r) TextRenderer.MeasureText(Convert.ToString(r(name)), grdList.Font).Width + 8).DefaultIfEmpty(0).Max()
             grdList.Columns.Add(New DataGridViewTextBoxColumn With {
-                .Name = argColumns(i, 0), .DataPropertyName = argColumns(i, 0), .HeaderText = argColumns(i, 1), .Width = CInt(argColumns(i, 2))})
+                .Name = name, .DataPropertyName = name, .HeaderText = argColumns(i, 1), .Width = Math.Max(CInt(argColumns(i, 2)), width)})
         Next
         grdList.DataSource = argData
         btnPrint = New Button With {.Name = "btnPrint", .Text = "印刷", .Dock = DockStyle.Bottom, .Height = 32}

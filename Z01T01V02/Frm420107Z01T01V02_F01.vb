@@ -115,19 +115,22 @@ Public Class Frm420107Z01T01V02_F01
         Dim rows As New List(Of Dictionary(Of String, Object))
         Using parser As New TextFieldParser(argPath, Encoding.GetEncoding("shift_jis"))
             parser.SetDelimiters(",")
-            Dim header() As String = If(parser.EndOfData, Nothing, parser.ReadFields())
-            Do While Not parser.EndOfData
-                Dim fields() As String = parser.ReadFields()
-                If Not header.SequenceEqual(FILE_COLUMNS) OrElse fields.Length <> header.Length Then
-                    MessageBox.Show(MessageManger.GetMessage("E0742019216", "データレイアウト"), "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                    Return False
-                End If
-                Dim values As New Dictionary(Of String, Object) From {{"input_kbn", m_InputKbn(StartMode)}, {"torikomi_ymd", DateTime.Now}}
-                For i As Integer = 0 To header.Length - 1
-                    If Not m_NotImported.Contains(header(i)) Then values(header(i)) = fields(i)
-                Next
-                rows.Add(values)
-            Loop
+            Try
+                Dim header() As String = If(parser.EndOfData, Nothing, parser.ReadFields())
+                Do While Not parser.EndOfData
+                    Dim fields() As String = parser.ReadFields()
+                    If Not header.SequenceEqual(FILE_COLUMNS) OrElse fields.Length <> header.Length Then Throw New MalformedLineException()
+                    Dim values As New Dictionary(Of String, Object) From {{"input_kbn", m_InputKbn(StartMode)}, {"torikomi_ymd", DateTime.Now}}
+                    For i As Integer = 0 To header.Length - 1
+                        If Not m_NotImported.Contains(header(i)) Then values(header(i)) = fields(i)
+                    Next
+                    rows.Add(values)
+                Loop
+            Catch ex As MalformedLineException
+                ' 列の違う行・読めない行（引用符の閉じていない行など）
+                MessageBox.Show(MessageManger.GetMessage("E0742019216", "データレイアウト"), "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Return False
+            End Try
         End Using
         If rows.Count = 0 Then
             MessageBox.Show(MessageManger.GetMessage("E0742019210", "ファイル"), "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -299,7 +299,10 @@ Partial Class DeliveryLabelForm
     Public Sub KariHikiukeSousin()
         Dim waiting As New WaitingForm(Me)
         waiting.Name = "GotoKariSousin"
-        waiting.ShowDialog()
+        If waiting.ShowDialog() = DialogResult.OK Then
+            MessageBox.Show(MessageManger.GetMessage("I0742010205", "仮引受送信"), "情報", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Search(False)
+        End If
     End Sub
 
     ''' <summary>
@@ -308,11 +311,14 @@ Partial Class DeliveryLabelForm
     Public Sub UnchinIkkatsuKeisan()
         Dim waiting As New WaitingForm(Me)
         waiting.Name = "UnchinUpdate"
-        waiting.ShowDialog()
+        If waiting.ShowDialog() = DialogResult.OK Then
+            MessageBox.Show(MessageManger.GetMessage("I0742010205", "運賃一括計算"), "情報", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Search(False)
+        End If
     End Sub
 
     ''' <summary>
-    ''' 監視タイマー：監視開始時刻から監視間隔（時間）が過ぎ、ほかの処理が実行中でなければ出荷先連携データを受信し、監視メッセージを表示する
+    ''' 監視タイマー：監視開始時刻から監視間隔（時間）が過ぎ、ほかの処理が実行中でなければ出荷先連携データを受信し、監視メッセージを表示する（受信があれば再検索）
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Timer1.Tick
         If SubKanshiMsgForm.ExecuteExists OrElse Now < SubKanshiMsgForm.LoadTime.AddHours(SubKanshiMsgForm.KanshiInterval) Then Exit Sub
@@ -320,6 +326,11 @@ Partial Class DeliveryLabelForm
         Dim waiting As New WaitingForm(Me)
         waiting.Name = "SyukaJusin"
         waiting.ShowDialog()
+        ' 出荷先連携データ受信件数がある場合は監視メッセージに出し、再検索する
+        If CenterServiceAction.SyukaDataRcvCnt > 0 Then
+            SubKanshiMsgForm.AddMessage(MessageManger.GetMessage("I0742010038"))
+            Search(False)
+        End If
         SubKanshiMsgForm.RefreshForm()
     End Sub
 

@@ -68,6 +68,38 @@ Public Class ModuleScreenTests
     End Sub
 
     <Fact>
+    Public Sub Job16_EveryValuePrintsWholeAndTheListShowsTheWholeNumber()
+        Const KANRI_NO As String = "K0000000000000000000001"
+        For Each kanriNo As String In {KANRI_NO, "K0000000000000000000002"}
+            AddShipment(kanriNo, "112233445566")
+            SetColumn("T070DpcPlnTrxHer_1", "todoke_kokyaku_zip", kanriNo, "160-0023")
+            SetColumn("T070DpcPlnTrxHer_1", "todoke_kokyaku_tel", kanriNo, "03-1111-2222")
+        Next
+        Dim printed As Byte() = PrintReport(KANRI_NO)
+        ' 末尾の1桁だけが違う値は、違うページになる
+        Assert.NotEqual(printed, PrintReport("K0000000000000000000002"))
+        For Each changed As String() In {({"tsuiseki_no", "112233445567"}), ({"todoke_kokyaku_zip", "160-0024"}), ({"todoke_kokyaku_tel", "03-1111-2223"})}
+            SetColumn("T070DpcPlnTrxHer_1", changed(0), KANRI_NO, changed(1))
+            Dim changedPage As Byte() = PrintReport(KANRI_NO)
+            Assert.NotEqual(printed, changedPage)
+            printed = changedPage
+        Next
+    End Sub
+
+    ''' <summary>管理番号の帳票印刷画面で印刷したページ（画面の管理番号列が値の全体を表示することも確かめる）</summary>
+    Private Function PrintReport(ByVal argKanriNo As String) As Byte()
+        If Directory.Exists(m_PrintFolder) Then Directory.Delete(m_PrintFolder, True)
+        Using frm As New l01P01V01.Frm420107l01P01V01(New List(Of String) From {argKanriNo}, "test")
+            frm.Show()
+            Pump()
+            Dim grid As DataGridView = Ctl(Of DataGridView)(frm, "grdList")
+            Assert.True(grid.Columns("kanri_no").Width > TextRenderer.MeasureText(argKanriNo, grid.Font).Width)
+            Click(frm, "btnPrint")
+        End Using
+        Return File.ReadAllBytes(Pages(l01P01V01.Frm420107l01P01V01.REPORT_NM).Single())
+    End Function
+
+    <Fact>
     Public Sub Job17_RePrintPrintsOneLabelPerTickedRowAndSearchesAgain()
         AddShipment("K0001", "")
         AddShipment("K0002", "")
@@ -120,12 +152,19 @@ Public Class ModuleScreenTests
 
     <Fact>
     Public Sub Job24_NewYuPackSavesAPlannedShipmentOfTheModesInputKind()
+        Dim misplaced As New List(Of String)
         OnDialogLater(Sub(dlg)
+                       ' 見出しは入力欄と同じ行に立つ
+                       For Each box As EditText In FindAll(Of EditText)(dlg)
+                           Dim caption As Label = FindAll(Of Label)(dlg).Single(Function(l) l.Text = box.GuideText)
+                           If caption.Top >= box.Bottom OrElse caption.Bottom <= box.Top Then misplaced.Add(box.GuideText)
+                       Next
                        Click(dlg, "btnSave")
                        Ctl(Of EditText)(dlg, "todoke_kokyaku1_nm").Text = "佐藤　一郎"
                        Click(dlg, "btnSave")
                    End Sub)
         Press(OpenList("1"), "ゆうパック@1新規")
+        Assert.Empty(misplaced)
         Assert.Equal({"お届け先名を入力してください。"}, Messages)
         Dim saved As DataTable = Query("SELECT h1.input_kbn, h3.del_kbn FROM T070DpcPlnTrxHer_1 h1 JOIN T070DpcPlnTrxHer_3 h3 ON h3.kanri_no = h1.kanri_no WHERE h1.todoke_kokyaku1_nm = :p0", "佐藤　一郎")
         Assert.Equal("5", saved.Rows.Cast(Of DataRow).Single()("input_kbn"))
@@ -166,9 +205,14 @@ Public Class ModuleScreenTests
         Assert.False(IsDBNull(row("torikomi_ymd")))
     End Sub
 
-    <Fact>
-    Public Sub Job21_FileInputRefusesAnotherLayout()
-        File.WriteAllText(m_CsvPath, "kanri_no,todoke_kokyaku1_nm" & vbCrLf & "K9,高橋" & vbCrLf, Encoding.GetEncoding("shift_jis"))
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub Job21_FileInputRefusesAnotherLayoutAndAnUnreadableLine(ByVal argUnreadable As Boolean)
+        File.WriteAllText(m_CsvPath, If(argUnreadable,
+                                        String.Join(",", Z01T01V02.Frm420107Z01T01V02_F01.FILE_COLUMNS) & vbCrLf &
+                                        "K9,T9,20261224,100-0001,東京都千代田区,,,高橋,03-0000-0000,山田商会,YUPACK01,0" & vbCrLf & "K8,""T8,x" & vbCrLf,
+                                        "kanri_no,todoke_kokyaku1_nm" & vbCrLf & "K9,高橋" & vbCrLf), Encoding.GetEncoding("shift_jis"))
         OnDialogLater(Sub(dlg)
                        Ctl(Of TextBox)(dlg, "txtFilePath").Text = m_CsvPath
                        Click(dlg, "btnExecute")

@@ -179,7 +179,8 @@ Public Class OutsideSystemTests
         Assert.True(Bar(frm, "仮引受送信").Enabled)
         OnDialog = Sub(dlg) Return
         Press(frm, "仮引受送信")
-        Assert.Empty(Messages)
+        Assert.Equal({"仮引受送信が終了しました。"}, Messages)
+        Assert.Equal("選択件数：0", Ctl(Of Label)(frm, "lblSelectedCnt").Text)
         Dim sent As DataRow = Query("SELECT kanri_no, tsuiseki_no, send_kbn, program_id FROM center_kari_hikiuke").Rows.Cast(Of DataRow).Single()
         Assert.Equal("K0001/T0001/2/420107M01P02V01", String.Join("/", sent.ItemArray))
         Assert.Equal(1, Query("SELECT * FROM T070DpcPlnTrxHer_3 WHERE khikiukemake_ymd IS NOT NULL").Rows.Count)
@@ -203,7 +204,8 @@ Public Class OutsideSystemTests
         Assert.True(Bar(frm, "運賃一括計算").Enabled)
         OnDialog = Sub(dlg) Return
         Press(frm, "運賃一括計算")
-        Assert.Empty(Messages)
+        Assert.Equal({"運賃一括計算が終了しました。"}, Messages)
+        Assert.Equal("選択件数：0", Ctl(Of Label)(frm, "lblSelectedCnt").Text)
         Assert.Equal("810/810/810", Fare("K0001"))
         Assert.Equal("180/180/180", Fare("K0002"))
         Assert.Equal(150, CInt(Query("SELECT shikii_jyuryo FROM T070DpcPlnTrxHer_2 WHERE kanri_no = 'K0002'").Rows(0)(0)))
@@ -260,6 +262,10 @@ Public Class OutsideSystemTests
             Invoke(timer, "OnTick", EventArgs.Empty)
             Assert.Equal("T0009", TsuisekiNo("K0001"))
             Assert.Equal(due.AddHours(1), SubKanshiMsgForm.LoadTime)
+            Dim monitor As SubKanshiMsgForm = Application.OpenForms.OfType(Of SubKanshiMsgForm)().Single()
+            Assert.EndsWith("出荷先連携データを受信しました。", CStr(FindAll(Of ListBox)(monitor).Single().Items(0)))
+            monitor.Close()
+            Assert.Equal("T0009", Ctl(Of FlexGridEx)(frm, "frgGrid")(1, "tsuiseki_no"))
         Finally
             Exec("DELETE FROM T070MemberHndlngPlcLnkageDic WHERE com_member_id = '002'")
             Exec("UPDATE T070SigStgMst SET constant01 = '0' WHERE sig_kbn = '70'")

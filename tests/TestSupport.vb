@@ -172,7 +172,7 @@ Public MustInherit Class UiTest
     Protected Shared Sub AddShipment(ByVal argKanriNo As String, ByVal argTsuisekiNo As String, Optional ByVal argName As String = "山田　太郎")
         Const KEYS As String = "com_member_id, com_pc_id, login_group_id, login_user_id, kanri_no, meisai_no, meisai_eda_no"
         Const VALS As String = "'001', '001', '001', '144', :p0, '0001', '0001'"
-        Exec("INSERT INTO T070DpcPlnTrxHer_1 (" & KEYS & ", tsuiseki_no, todoke_kokyaku1_nm, todoke_kokyaku_key_cd, haisoyoteidd_ymd, print_no) VALUES (" & VALS & ", :p1, :p2, :p0, '20261216', 'YUPACK01')",
+        Exec("INSERT INTO T070DpcPlnTrxHer_1 (" & KEYS & ", tsuiseki_no, todoke_kokyaku1_nm, todoke_kokyaku_key_cd, haisoyoteidd_ymd, print_no) VALUES (" & VALS & ", :p1, :p2, left(:p0, 15), '20261216', 'YUPACK01')",
              argKanriNo, argTsuisekiNo, argName)
         Exec("INSERT INTO T070DpcPlnTrxHer_2 (" & KEYS & ", yubin_sbt) VALUES (" & VALS & ", '0')", argKanriNo)
         Exec("INSERT INTO T070DpcPlnTrxHer_3 (" & KEYS & ", del_kbn, okuriprint_ymd, toroku_ymd) VALUES (" & VALS & ", '0', CURRENT_TIMESTAMP, CURRENT_TIMESTAMP)", argKanriNo)
