@@ -13,6 +13,7 @@ Public Module Program
     <STAThread()>
     Public Sub Main(ByVal args As String())
         Application.EnableVisualStyles()
+        AddHandler Application.ThreadException, AddressOf Application_ThreadException
         SystemContext.Initialize()
         Dim frm As DeliveryLabelForm
         If args.Length = 0 Then
@@ -31,6 +32,13 @@ Public Module Program
         If Not String.IsNullOrEmpty(frm.retResult) Then
             Console.WriteLine(frm.retResult)
         End If
+    End Sub
+
+    ''' <summary>
+    ''' 画面の処理で捕捉されなかった例外のメッセージを表示し、処理を続ける（ホストの既定の例外画面と同じく画面は閉じない）。
+    ''' </summary>
+    Private Sub Application_ThreadException(ByVal sender As Object, ByVal e As Threading.ThreadExceptionEventArgs)
+        MessageBox.Show(e.Exception.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
     End Sub
 
 End Module
