@@ -31,28 +31,33 @@ Namespace Utility
                 lines.Add(cols.Select(Function(c) CStr(row.Cells(c.Index).FormattedValue)).ToList())
             Next
             Dim nextRow As Integer = 1
+            ' 字と列幅はどのページも同じなので、最初のページで一度だけ決める
+            Dim font As Font = Nothing
+            Dim widths As List(Of Single) = Nothing
             Using doc As New PrintDocument With {.DocumentName = argTitle}
                 AddHandler doc.PrintPage,
                     Sub(sender As Object, e As PrintPageEventArgs)
                         Dim bounds As Rectangle = e.MarginBounds
-                        Dim widths As List(Of Single) = Nothing
-                        Using font As Font = FitFont(e.Graphics, argGrid.Font.FontFamily, bounds.Width, lines, widths)
-                            Dim lineHeight As Integer = font.Height + 4
-                            Dim y As Integer = bounds.Top
-                            e.Graphics.DrawString(argTitle, font, Brushes.Black, bounds.Left, y)
-                            y += lineHeight * 2
-                            DrawLine(e.Graphics, font, bounds.Left, y, widths, lines(0))
-                            e.Graphics.DrawLine(Pens.Black, bounds.Left, y + lineHeight - 2, bounds.Right, y + lineHeight - 2)
+                        If font Is Nothing Then font = FitFont(e.Graphics, argGrid.Font.FontFamily, bounds.Width, lines, widths)
+                        Dim lineHeight As Integer = font.Height + 4
+                        Dim y As Integer = bounds.Top
+                        e.Graphics.DrawString(argTitle, font, Brushes.Black, bounds.Left, y)
+                        y += lineHeight * 2
+                        DrawLine(e.Graphics, font, bounds.Left, y, widths, lines(0))
+                        e.Graphics.DrawLine(Pens.Black, bounds.Left, y + lineHeight - 2, bounds.Right, y + lineHeight - 2)
+                        y += lineHeight
+                        Do While nextRow < lines.Count AndAlso y + lineHeight <= bounds.Bottom
+                            DrawLine(e.Graphics, font, bounds.Left, y, widths, lines(nextRow))
                             y += lineHeight
-                            Do While nextRow < lines.Count AndAlso y + lineHeight <= bounds.Bottom
-                                DrawLine(e.Graphics, font, bounds.Left, y, widths, lines(nextRow))
-                                y += lineHeight
-                                nextRow += 1
-                            Loop
-                        End Using
+                            nextRow += 1
+                        Loop
                         e.HasMorePages = nextRow < lines.Count
                     End Sub
-                Return Print(doc)
+                Try
+                    Return Print(doc)
+                Finally
+                    If font IsNot Nothing Then font.Dispose()
+                End Try
             End Using
         End Function
 
