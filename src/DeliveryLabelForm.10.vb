@@ -365,6 +365,7 @@ Partial Public Class DeliveryLabelForm
         ' opens.
         Dim frmObj As New jp.pelrora.LabelPrintClient.H02P01V01.MainForm(1, inputKBN)
         frmObj.ShowDialog()
+        frmObj.Dispose()
     End Sub
 
     ''' <summary>
@@ -392,6 +393,7 @@ Partial Public Class DeliveryLabelForm
 
         Dim frmObj As New jp.pelrora.LabelPrintClient.H02P01V01.MainForm(1, inputKBN)
         frmObj.ShowDialog()
+        frmObj.Dispose()
 
     End Sub
 
@@ -481,6 +483,7 @@ Partial Public Class DeliveryLabelForm
 
             Dim frmObj As New ShipmentHistoryPrintForm("420107M01P02V01", m_startMode)
             frmObj.ShowDialog()
+            frmObj.Dispose()
 
             Search(False)
 

@@ -217,6 +217,7 @@ Partial Class DeliveryLabelForm
         If DispColumnCheck.ShowDialog() = DialogResult.OK Then
             frgGrid.SortByTable(formname, frgGrid.Name)
         End If
+        DispColumnCheck.Dispose()
     End Sub
 
     ''' <summary>
@@ -325,9 +326,8 @@ Partial Class DeliveryLabelForm
         SubKanshiMsgForm.LoadTime = SubKanshiMsgForm.LoadTime.AddHours(SubKanshiMsgForm.KanshiInterval)
         Dim waiting As New WaitingForm(Me)
         waiting.Name = "SyukaJusin"
-        waiting.ShowDialog()
-        ' 出荷先連携データ受信件数がある場合は監視メッセージに出し、再検索する
-        If CenterServiceAction.SyukaDataRcvCnt > 0 Then
+        ' 受信できて出荷先連携データ受信件数がある場合は監視メッセージに出し、再検索する
+        If waiting.ShowDialog() = DialogResult.OK AndAlso CenterServiceAction.SyukaDataRcvCnt > 0 Then
             SubKanshiMsgForm.AddMessage(MessageManger.GetMessage("I0742010038"))
             Search(False)
         End If
@@ -374,6 +374,10 @@ Partial Class DeliveryLabelForm
 
                 bRet = CenterServiceAction.ExecuteCenterLinkageAction(ExecFlg, SystemContext.LoginUserID, _
                                                                         Me.FormID, retMsg)
+                If Not bRet Then
+                    MessageBox.Show(retMsg, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Return False
+                End If
 
             ElseIf argWtingForm.Name = "UnchinUpdate" Then
                 argWtingForm.SetMessage("運賃計算処理中．．．")
@@ -405,14 +409,15 @@ Partial Class DeliveryLabelForm
                 m_UnchinSuccess = 0
                 m_UnchinError = 0
 
-                ' Zip init must succeed before JIS init. If JIS init fails, FinZip undoes the zip
-                ' init before throwing. Once both are up, the Finally releases them in every case,
-                ' including when UnchinUpdate throws.
+                ' Zip init must succeed before JIS init. If JIS init fails, FinZip and EndZip undo
+                ' the zip init before throwing. Once both are up, the Finally releases them in every
+                ' case, including when UnchinUpdate throws.
                 If SearchJisBridge.ShrJIS_InitZip() = -1 Then
                     Throw New ApplicationException("住所検索エンジン起動エラー")
                 End If
                 If SearchJisBridge.ShrJIS_InitJis() = -1 Then
                     SearchJisBridge.ShrJIS_FinZip()
+                    SearchJisBridge.ShrJIS_EndZip()
                     Throw New ApplicationException("住所検索エンジン起動エラー")
                 End If
 

@@ -482,8 +482,8 @@ Partial Public Class DeliveryLabelForm
                                 'ロック
                                 blnLock = SearchCon.LockRec("420107M01P02V01", "9", "2", strImage, strPDKB, strKey)
 
-                                ' A Return inside Try still runs Finally, so UnLockRec is called
-                                ' here too.
+                                ' A Return inside Try still runs Finally, which unlocks only when
+                                ' the lock was taken.
                                 If Not blnLock Then
                                     Return
                                 End If
@@ -632,11 +632,13 @@ Partial Public Class DeliveryLabelForm
 
             ErrMsg = String.Empty
             ' This Finally block runs on every exit from the handler, including the early Return
-            ' statements and clicks that never took the lock. It uses the same program id and "9"
-            ' that were passed to LockRec.
-            blnLock = SearchCon.UnLockRec("420107M01P02V01", "9", ErrMsg)
-            If Not blnLock Then
-                MessageBox.Show(ErrMsg, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ' statements, and unlocks only when this click took the lock. It uses the same program
+            ' id and "9" that were passed to LockRec.
+            If blnLock Then
+                blnLock = SearchCon.UnLockRec("420107M01P02V01", "9", ErrMsg)
+                If Not blnLock Then
+                    MessageBox.Show(ErrMsg, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                End If
             End If
 
         End Try

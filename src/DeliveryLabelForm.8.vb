@@ -20,7 +20,6 @@ Partial Public Class DeliveryLabelForm
             '１行単位で背景色をセットする
             SetGridRowColor(i, OffMode)
         Next
-        frgGrid.Redraw = True
         If flg Then
             frgGrid.Redraw = True
         End If
@@ -373,6 +372,7 @@ Partial Public Class DeliveryLabelForm
                 printForm.RePrint = True
                 printForm.ShowDialog()
                 printResult = printForm.retResult
+                printForm.Dispose()
                 printForm = Nothing
 
                 '再印刷の時は検索データが更新されないため、ここでメッセージを表示する
@@ -387,9 +387,8 @@ Partial Public Class DeliveryLabelForm
             Search(False)
 
         Catch ex As Exception
-            ' Exceptions are only logged and the user sees no message. The re-search is skipped as
-            ' well.
-            WriteErrLog.WriteErrLog(ex)
+            ' Exceptions are logged and shown to the user. The re-search is skipped.
+            WriteErrLog.WriteErrLog(ex, True)
         End Try
     End Sub
 #End Region

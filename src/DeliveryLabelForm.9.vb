@@ -197,6 +197,8 @@ Partial Public Class DeliveryLabelForm
             End If
 
         ElseIf m_startMode = 1 Then
+            ' センタ更新連携状態が連携中か（連携中のまま抜けるときは Finally で連携可能に戻す）
+            Dim renkeiChu As Boolean = False
             Try
                 '管理No.の範囲取得
                 Dim minKanriNo1, maxKanriNo1 As String
@@ -241,8 +243,8 @@ Partial Public Class DeliveryLabelForm
                     Dim executeFlg As New CenterServiceAction.ExecuteFlg
                     ' SEND False with RECV True marks the center linkage as in progress. The
                     ' same call with both flags True, after the first commit, makes it
-                    ' available again. If this call fails, the method leaves before any
-                    ' database change.
+                    ' available again; on any earlier way out the Finally makes that call. If
+                    ' this call fails, the method leaves before any database change.
                     executeFlg.SYUKKASAKI_RENKEI_MOTO_SEND = False
                     executeFlg.SYUKKASAKI_RENKEI_RECV = True
                     Dim errMsg As String = String.Empty
@@ -250,6 +252,7 @@ Partial Public Class DeliveryLabelForm
                         MessageBox.Show(errMsg, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Exit Sub
                     End If
+                    renkeiChu = True
 
 
                     '発送済みデータチェック
@@ -283,8 +286,8 @@ Partial Public Class DeliveryLabelForm
                                     MessageBox.Show(MessageManger.GetMessage("E0742019079"), _
                                                     "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                                     ' The throw skips straight to the Catch after the message
-                                    ' has been shown. The Finally then unlocks and
-                                    ' Search(False) still runs.
+                                    ' has been shown. The Finally then makes the center linkage
+                                    ' available again and unlocks, and Search(False) still runs.
                                     Throw New Exception("")
                                 End If
                                 ' Resetting all three values starts the next batch of 50 from
@@ -385,16 +388,16 @@ Partial Public Class DeliveryLabelForm
                 'Commit changes to the database
                 data.Commit()
 
-                'センタ連携有の場合、センタ更新連携状態を連携可能とする
+                'センタ連携有の場合、センタ更新連携状態を連携可能とする（失敗しても復元は行う）
                 If memberInfo IsNot Nothing _
                    AndAlso Utility.Core.ReplaceNullValueAsString(memberInfo("env_kbn"), String.Empty).Equals("0") Then
+                    renkeiChu = False
                     Dim executeFlg As New CenterServiceAction.ExecuteFlg
                     executeFlg.SYUKKASAKI_RENKEI_MOTO_SEND = True
                     executeFlg.SYUKKASAKI_RENKEI_RECV = True
                     Dim errMsg As String = String.Empty
                     If CenterServiceAction.ExecuteCenterLinkageAction(executeFlg, Z01I01V01.Configuration.SystemContext.LoginUserID, String.Empty, errMsg) = False Then
                         MessageBox.Show(errMsg, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                        Exit Sub
                     End If
                 End If
 
@@ -441,7 +444,23 @@ Partial Public Class DeliveryLabelForm
                 data.Commit()
 
             Catch ex As Exception
+                data.Rollback()
+                ' 空のメッセージの例外は、メッセージを表示済みのチェックエラー
+                If ex.Message <> String.Empty Then
+                    MessageBox.Show(MessageManger.GetMessage("E0742019013", "発送履歴データ"), _
+                                    "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                End If
             Finally
+                'センタ更新連携状態を連携中のまま抜ける場合は連携可能に戻す
+                If renkeiChu Then
+                    Dim executeFlg As New CenterServiceAction.ExecuteFlg
+                    executeFlg.SYUKKASAKI_RENKEI_MOTO_SEND = True
+                    executeFlg.SYUKKASAKI_RENKEI_RECV = True
+                    Dim errMsg As String = String.Empty
+                    If CenterServiceAction.ExecuteCenterLinkageAction(executeFlg, Z01I01V01.Configuration.SystemContext.LoginUserID, String.Empty, errMsg) = False Then
+                        MessageBox.Show(errMsg, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    End If
+                End If
                 'ロック解除
                 lockMesg = String.Empty
                 flg = Entity.T070XclCtl.UnLockRec("420107M01P02V01", "4", lockMesg)

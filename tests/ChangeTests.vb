@@ -160,6 +160,30 @@ Public Class ChangeTests
         Assert.Equal("T0009", Grid(frm)(1, "tsuiseki_no"))
         Assert.Empty(Query("SELECT * FROM T070XclCtl").Rows)
     End Sub
+
+    ''' <summary>
+    ''' 更新（起動モード 1）の途中の失敗：追跡番号の消去が失敗すれば復元を取り消して知らせ、センタへの取消の送信が失敗すれば
+    ''' 知らせて復元は行う。
+    ''' </summary>
+    <Theory>
+    <InlineData("T070DpcPlnTrxHer_3", "tsuiseki_no_ymd IS NOT NULL", "発送履歴データ更新エラーが発生しました。", "1")>
+    <InlineData("center_renkei", "del_kbn = '0'", "センタ連携でエラーが発生しました。", "0")>
+    Public Sub Job14_Mode1ReportsAFailureAndEndsItsTransaction(ByVal argTable As String, ByVal argCheck As String, ByVal argMessage As String, ByVal argDelKbn As String)
+        AddSentShipment("K0001")
+        Exec("UPDATE T070DpcPlnTrxHer_3 SET tsuiseki_no_ymd = CURRENT_TIMESTAMP")
+        Exec("UPDATE T070MemberDic SET env_kbn = '0'")
+        Dim frm As DeliveryLabelForm = OpenList("1")
+        Tick(frm, 1)
+        Exec("ALTER TABLE " & argTable & " ADD CONSTRAINT test_failure CHECK (" & argCheck & ") NOT VALID")
+        Try
+            Press(frm, "更新")
+        Finally
+            Exec("ALTER TABLE " & argTable & " DROP CONSTRAINT test_failure")
+        End Try
+        Assert.StartsWith(argMessage, Messages.Single())
+        Assert.Equal(argDelKbn, Her3("K0001", "del_kbn"))
+        Assert.Empty(Query("SELECT * FROM T070XclCtl").Rows)
+    End Sub
 #End Region
 
 #Region "補助"

@@ -266,6 +266,13 @@ Public Class OutsideSystemTests
             Assert.EndsWith("出荷先連携データを受信しました。", CStr(FindAll(Of ListBox)(monitor).Single().Items(0)))
             monitor.Close()
             Assert.Equal("T0009", Ctl(Of FlexGridEx)(frm, "frgGrid")(1, "tsuiseki_no"))
+            ' 受信できない連携データ：失敗を知らせ、受信の報告はしない
+            Exec("INSERT INTO center_renkei (moto_member_id, moto_pc_id, kanri_no, saki_member_id, saki_pc_id, saki_user_id, del_kbn," &
+                 " shipment) VALUES ('002', '001', 'K0002', '001', '001', '144', '0', 'x')")
+            SubKanshiMsgForm.LoadTime = due
+            Invoke(timer, "OnTick", EventArgs.Empty)
+            Assert.StartsWith("センタ連携でエラーが発生しました。", Messages.Single())
+            Assert.Empty(Application.OpenForms.OfType(Of SubKanshiMsgForm)())
         Finally
             Exec("DELETE FROM T070MemberHndlngPlcLnkageDic WHERE com_member_id = '002'")
             Exec("UPDATE T070SigStgMst SET constant01 = '0' WHERE sig_kbn = '70'")
