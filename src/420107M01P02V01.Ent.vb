@@ -1533,6 +1533,7 @@ Public Class UnchinPrintEntity
             strQuery.AppendLine(strQueryWhere.ToString)
             prdQuery = dAccess.CreatePreparedQuery(strQuery.ToString)
             prdQuery.ExecuteNoQuery()
+            prdQuery.Dispose()
 
             '各追跡No(日付情報)
             strQuery = New StringBuilder

@@ -292,6 +292,7 @@ Partial Class DeliveryLabelForm
         Next
         Dim frm As New Sub420107M01P02V01_1(lstKANRI_NO)
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     ''' <summary>

@@ -151,16 +151,14 @@ Public Class ShippingHistoryLogic
 #End Region
     ''' <summary>
     ''' Same merge as GetComboHashFromTwoCodes, with the first list again winning on a shared
-    ''' code_no. The difference is how each list is fetched.
+    ''' code_no. The difference is that both lists include codes no longer in use.
     ''' </summary>
     Public Function GetComboHashFromTwoCodesAll(ByVal codeNM_1 As String, ByVal codeNM_2 As String) As Dictionary(Of String, String)
         Dim codeHash As New Dictionary(Of String, String)
         Dim dataTbl As DataTable
 
         dataTbl = New DataTable
-        ' Only the first list is read through GetCodeListAll. The second list below is still
-        ' read through GetCodeList, so the two halves come from different fetch methods.
-        ' Changing either call changes which codes can appear.
+        ' Both lists are read through GetCodeListAll, so codes no longer in use still appear.
         dataTbl = T070CodMst.GetCodeListAll(codeNM_1)
         For Index As Integer = 0 To dataTbl.Rows.Count - 1
             '値（キー）、表示用文字列のセット
@@ -170,7 +168,7 @@ Public Class ShippingHistoryLogic
 
         dataTbl = New DataTable
         ' On overlap, this list's text is dropped in favour of the list fetched above.
-        dataTbl = T070CodMst.GetCodeList(codeNM_2)
+        dataTbl = T070CodMst.GetCodeListAll(codeNM_2)
         For Index As Integer = 0 To dataTbl.Rows.Count - 1
 
             ' The same rule as in GetComboHashFromTwoCodes applies: a duplicate here is
@@ -548,10 +546,7 @@ Public Class ShippingHistoryLogic
             row("motochaku_sbt") = .Item(iRow, "motochaku_sbt").ToString().Trim
             row("daibiki_sbt") = .Item(iRow, "daibiki_sbt").ToString().Trim
             row("kakitome_security_sbt") = .Item(iRow, "kakitome_security_sbt").ToString().Trim
-            ' print_no is the only field copied without Trim, so any leading or trailing
-            ' spaces it carries reach the table unchanged. Adding Trim here would change the
-            ' stored value whenever print_no is padded.
-            row("print_no") = .Item(iRow, "print_no").ToString()
+            row("print_no") = .Item(iRow, "print_no").ToString().Trim
             row("todoke_kokyaku_key_cd") = .Item(iRow, "todoke_kokyaku_key_cd").ToString().Trim
             row("todoke_kokyaku_zip") = .Item(iRow, "todoke_kokyaku_zip").ToString().Trim
             row("todoke_kokyaku_adr1") = .Item(iRow, "todoke_kokyaku_adr1").ToString().Trim

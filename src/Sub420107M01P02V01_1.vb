@@ -69,6 +69,7 @@ Public Class Sub420107M01P02V01_1
                 Dim fSub420107M01P02V01_3 As New Sub420107M01P02V01_3(Me.lstKANRI_NO.Count, True)
                 ' The result dialog is told True only when the confirmation returned OK.
                 fSub420107M01P02V01_3.ShowDialog()
+                fSub420107M01P02V01_3.Dispose()
 
             Else
 
@@ -76,8 +77,10 @@ Public Class Sub420107M01P02V01_1
                 Dim fSub420107M01P02V01_3 As New Sub420107M01P02V01_3(Me.lstKANRI_NO.Count, False)
                 ' Any other confirmation result, including closing the window, passes False.
                 fSub420107M01P02V01_3.ShowDialog()
+                fSub420107M01P02V01_3.Dispose()
 
             End If
+            fSub420107M01P02V01_2.Dispose()
             ' The caller gets OK even when the confirmation was declined.
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Catch ex As System.ApplicationException

@@ -80,10 +80,12 @@ Public Class Sub420107M01P02V01_2
 
         ' Exactly one record is handled per tick at a 1000 ms interval, so N records take at least
         ' N seconds. Value is raised only after SendDVMail returns, so the same record is never
-        ' read twice. The returned status is not checked, so a -2 still counts as done.
+        ' read twice. A status other than 1 is an error, handled like an exception.
         Try
             'DVメール送信処理
-            Me.SendDVMail()
+            If Me.SendDVMail() <> 1 Then
+                Throw New ApplicationException("メール送信エラー")
+            End If
 
             'メール生成完了数インクリメント
             Me.progressBar.Value = Me.progressBar.Value + 1
@@ -475,8 +477,8 @@ Public Class Sub420107M01P02V01_2
             newMailItem = Nothing
         Else
             SessionControl.DownLoadMail = False
-            ' From here any runtime error moves on to the next statement. Failures in Compose or
-            ' Send therefore never reach the Catch in tmrLoop_Tick.
+            ' From here any runtime error moves on to the next statement. A failure in Compose or
+            ' Send is kept in Err and reported as -1 after the sign-off.
             On Error Resume Next
 
             'イベントログインコマンド
@@ -537,6 +539,12 @@ Public Class Sub420107M01P02V01_2
             '***********************************************************
 
             SessionControl = Nothing
+
+            'コンポーズ・送信のエラー
+            If Err.Number <> 0 Then
+                SendDVMail = -1
+                Exit Function
+            End If
         End If
 
         ' Both the Outlook and MAPI paths that reach here report 1.

@@ -167,6 +167,7 @@ Public Class Sub420107M01P02V01_4
             ' MaxLength of 8. A cancelled calendar leaves the date unchanged.
             txtHAISOYOTEIDD_YMD.Text = dlg.SelectDate.ToString("yyyyMMdd")
         End If
+        dlg.Dispose()
     End Sub
 #End Region
 End Class

@@ -23,6 +23,17 @@ Public Class ListTests
     End Sub
 
     <Fact>
+    Public Sub Job1_TimeSlotColumnNamesCodesNoLongerInUseOfBothLists()
+        Exec("INSERT INTO T070CodMst VALUES ('配達時間帯区分（郵便）', '04', '夜間（旧）', '夜間（旧）', 4, '1')")
+        Try
+            Dim frm As DeliveryLabelForm = OpenList()
+            Assert.Equal("夜間（旧）", Ctl(Of FlexGridEx)(frm, "frgGrid").Cols("haitatsushitei_zon_kbn").DataMap("04"))
+        Finally
+            Exec("DELETE FROM T070CodMst WHERE code_kbn_nm = '配達時間帯区分（郵便）' AND code_no = '04'")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Job1_DestinationUserGetsTheOriginListAndButtons()
         Exec("INSERT INTO T070MemberHndlngPlcLnkageDic (com_member_id, com_pc_id, login_user_id, syu_com_member_id, syu_com_pc_id," &
              " syu_login_user_id, apl_stt_ymd, apl_tmt_ymd) VALUES ('001', '001', '144', '002', '001', '200', 20000101, 29991231)")

@@ -45,6 +45,21 @@ Public Class OutsideSystemTests
              " okuriprint_ymd, tsuiseki_no, saki_send_ymd) VALUES ('001', '001', 'K0001', '002', '001', '200', '0', now(), 'T0009', now())")
     End Sub
 
+    ''' <summary>メーラー連携を押してメールを生成し、結果画面の文言を返す。</summary>
+    Private Function RunMailer(ByVal argForm As DeliveryLabelForm) As String
+        Dim result As String = Nothing
+        OnDialog = Sub(dlg)
+                       If TypeOf dlg Is Sub420107M01P02V01_1 Then
+                           dlg.BeginInvoke(New Action(Sub() Ctl(Of Button)(dlg, "btnCreateMail").PerformClick()))
+                       ElseIf TypeOf dlg Is Sub420107M01P02V01_3 Then
+                           result = Ctl(Of Label)(dlg, "lblMessage").Text
+                           dlg.Close()
+                       End If
+                   End Sub
+        Press(argForm, "メーラー連携")
+        Return result
+    End Function
+
     ''' <summary>送り状の追跡番号</summary>
     Private Shared Function TsuisekiNo(ByVal argKanriNo As String) As String
         Return CStr(Query("SELECT tsuiseki_no FROM T070DpcPlnTrxHer_1 WHERE kanri_no = :p0", argKanriNo).Rows(0)(0))
@@ -65,17 +80,7 @@ Public Class OutsideSystemTests
         SetColumn("T070DpcPlnTrxHer_1", "todoke_mail1_adr", "K0001", "taro@example.jp")
         SetColumn("T070DpcPlnTrxHer_1", "todoke_kokyaku_adr1", "K0001", "東京都千代田区霞が関1-1")
         Dim frm As DeliveryLabelForm = OpenAndTick(1)
-        Dim result As String = Nothing
-        OnDialog = Sub(dlg)
-                       If TypeOf dlg Is Sub420107M01P02V01_1 Then
-                           dlg.BeginInvoke(New Action(Sub() Ctl(Of Button)(dlg, "btnCreateMail").PerformClick()))
-                       ElseIf TypeOf dlg Is Sub420107M01P02V01_3 Then
-                           result = Ctl(Of Label)(dlg, "lblMessage").Text
-                           dlg.Close()
-                       End If
-                   End Sub
-        Press(frm, "メーラー連携")
-        Assert.Equal("メール生成を終了", result)
+        Assert.Equal("メール生成を終了", RunMailer(frm))
         Assert.Equal(3, Dialogs.Count)
         Assert.Empty(Messages)
         Dim mail As String = File.ReadAllText(Directory.GetFiles(m_MailFolder).Single())
@@ -85,6 +90,19 @@ Public Class OutsideSystemTests
                                  "発送予定日　：　2026/12/16", "追跡番号　：　T0001",
                                  "browser"" ""http://127.0.0.1/tracking?&req1=T0001", "お届け先　：　東京都千代田区霞が関1-1", "",
                                  "サンプル商会"), mail)
+    End Sub
+
+    <Fact>
+    Public Sub Mailer_AFailedSendStopsAndIsReported()
+        AddShipment("K0001", "T0001")
+        ' メールフォルダの名前のファイルがあると、メールクライアントの代替は書けない
+        File.WriteAllText(m_MailFolder, String.Empty)
+        Try
+            Assert.Equal("メール生成を中止", RunMailer(OpenAndTick(1)))
+        Finally
+            File.Delete(m_MailFolder)
+        End Try
+        Assert.Equal({"メールの生成中にエラーが発生したため、処理を中止しました。"}, Messages)
     End Sub
 
     <Fact>
