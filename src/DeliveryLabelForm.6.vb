@@ -554,13 +554,14 @@ Partial Public Class DeliveryLabelForm
                                                 ' successful lookup. Later changes to HaiSTListDT
                                                 ' are not picked up. A duplicate trimmed CODE_NO
                                                 ' makes Hashtable.Add throw, and the Catch reports
-                                                ' it in a message box.
+                                                ' it in a message box. A missing or empty code list
+                                                ' gives an empty table.
                                                 If HaiSTList Is Nothing Then
 
+                                                    HaiSTList = New Hashtable()
                                                     If HaiSTListDT IsNot Nothing Then
                                                         If HaiSTListDT.Rows.Count > 0 Then
 
-                                                            HaiSTList = New Hashtable()
                                                             For Each StatusRevision In HaiSTListDT.Rows
                                                                 HaiSTList.Add(ReplaceNullValueAsString(StatusRevision.Item("CODE_NO"), String.Empty).Trim(), ReplaceNullValueAsString(StatusRevision.Item("CONSTANT01"), String.Empty).Trim())
                                                             Next
