@@ -25,7 +25,7 @@ Partial Public Class DeliveryLabelForm
         currentT070 = T070MemberDic.GetCurrentComMemberInfo()
 
         ''処理のモード、区分をチェックする
-        If (m_startMode = 0 AndAlso (Not gomiSerchFlg) AndAlso (Not currentT070 Is Nothing) AndAlso Utility.Core.ReplaceNullValueAsString(currentT070("env_kbn"), String.Empty).Equals("0")) Then
+        If (m_startMode = 0 AndAlso (Not gomiSearchFlg) AndAlso (Not currentT070 Is Nothing) AndAlso Utility.Core.ReplaceNullValueAsString(currentT070("env_kbn"), String.Empty).Equals("0")) Then
             ' DefaultView.ToTable copies only the rows the current view shows. This check
             ' applies only in sending mode, outside the trash list, and when env_kbn is "0".
             Dim dtGomi As DataTable = DirectCast(frgGrid.DataSource, DataTable).DefaultView.ToTable()
@@ -139,7 +139,7 @@ Partial Public Class DeliveryLabelForm
 
             ' In the trash list rows are removed with PhysicalDelete. Otherwise they go
             ' through LogicDelete.
-            If gomiSerchFlg Then ''ゴミ箱から取消データに対しての処理
+            If gomiSearchFlg Then ''ゴミ箱から取消データに対しての処理
                 If MessageBox.Show(Z01I01V01.Utility.MessageManger.GetMessage("I0742010001"), "情報", MessageBoxButtons.OKCancel, MessageBoxIcon.Information, MessageBoxDefaultButton.Button2) <> Windows.Forms.DialogResult.OK Then
                     Exit Sub
                 End If

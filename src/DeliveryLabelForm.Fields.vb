@@ -24,7 +24,7 @@ Partial Public Class DeliveryLabelForm
     ''' スタータス
     ''' </summary>
     ''' <remarks></remarks>
-    Dim gomiSerchFlg As Boolean = False
+    Dim gomiSearchFlg As Boolean = False
 
     '出荷先ユーザー判定
     Private SyukaSakiUser As Boolean = False

@@ -309,7 +309,7 @@ Partial Public Class DeliveryLabelForm
             Return
         End If
         ' Double-clicks do nothing while the trash search is active.
-        If gomiSerchFlg Then
+        If gomiSearchFlg Then
             Return
         End If
         Dim targetRow As DataRow = CType(Me.frgGrid.Rows(Me.frgGrid.RowSel).DataSource, DataRowView).Row
@@ -436,7 +436,7 @@ Partial Public Class DeliveryLabelForm
         Dim LastStatusStr As String
         Dim NewStatus As String
         Dim ErrMsg As String
-        Dim ReturmParam As Hashtable
+        Dim ReturnParam As Hashtable
 
         Dim StatusRevision As DataRow
         Dim LastHandlingDateStr As String
@@ -492,7 +492,7 @@ Partial Public Class DeliveryLabelForm
 
                                 dt = New DataTable()
                                 dtTrcNoRange = New DataTable()
-                                ReturmParam = New Hashtable()
+                                ReturnParam = New Hashtable()
 
                                 tsCl = New CenterInterface.TrackingInformationService
 
@@ -522,7 +522,7 @@ Partial Public Class DeliveryLabelForm
 
                                     '引数の戻り値が返す変数
                                     '変換元情報を戻り値が返す変数に入れる
-                                    tsCl.GetTrackingInformation(dtTrcNoRange, dt, ReturmParam)
+                                    tsCl.GetTrackingInformation(dtTrcNoRange, dt, ReturnParam)
 
 
                                     '●データロガー連携処理①●
@@ -673,8 +673,8 @@ Partial Public Class DeliveryLabelForm
     End Sub
 
     '直接入力行の値は、確定するまでリンクに関連する行が取得できないため、一覧再作成時に行う
-    Private Sub frgGrid_SetHypeLink()
-        If gomiSerchFlg = True Then Exit Sub
+    Private Sub frgGrid_SetHyperLink()
+        If gomiSearchFlg = True Then Exit Sub
 
         Dim i As Integer
 

@@ -67,7 +67,7 @@ Partial Public Class DeliveryLabelForm
         Dim syukkaList As DataTable
 
 
-        If gomiSerchFlg = True Then
+        If gomiSearchFlg = True Then
             'サブコントロールに展開中
             If SubKanshiMsgForm.ExecuteExists Then
                 MessageBox.Show(MessageManger.GetMessage("E0742019093"), "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)

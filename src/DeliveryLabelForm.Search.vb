@@ -46,7 +46,7 @@ Partial Public Class DeliveryLabelForm
             ' NormalColor, or unchecked while it is not.
             If (chkGomi.Checked And Me.frgGrid.Styles.Alternate.BackColor = System.Drawing.Color.FromName(SystemContext.SysInfo.NormalColor) Or chkGomi.Checked = False And Me.frgGrid.Styles.Alternate.BackColor <> System.Drawing.Color.FromName(SystemContext.SysInfo.NormalColor)) Then
                 ChangeGomiButton(chkGomi.Checked)
-                gomiSerchFlg = chkGomi.Checked
+                gomiSearchFlg = chkGomi.Checked
             End If
             If chkGomi.Checked Then
                 Me.frgGrid.Styles.Alternate.BackColor = System.Drawing.Color.FromName(SystemContext.SysInfo.GomiColor)
@@ -87,7 +87,7 @@ Partial Public Class DeliveryLabelForm
 
         frgGrid.DataSource = dt
 
-        frgGrid_SetHypeLink()
+        frgGrid_SetHyperLink()
 
         Dim del As Boolean = False
         ' del_kbn is "1" only when chkGomi is checked, and only then are the rows colored as
@@ -222,9 +222,9 @@ Partial Public Class DeliveryLabelForm
             dr("todoke_kokyaku_tel") = txtTel.Text
             dr("todoke_kokyaku_nm") = CustomerNameInput.Text
         End If
-        ' ControlComGetter turns the checkbox into "1" or "0", and Search reads this value back to
+        ' GetControlValue turns the checkbox into "1" or "0", and Search reads this value back to
         ' pick the row coloring.
-        dr("del_kbn") = ControlComGetter(chkGomi)
+        dr("del_kbn") = GetControlValue(chkGomi)
         If chkSyukasakiKbn.Checked Or allchk Then
             dr("syuka_kokyaku_adr") = txtKOKYAKU_ADR.Text
             ' Hyphens are removed, so "123-4567" is sent as "1234567".
@@ -429,7 +429,7 @@ Partial Public Class DeliveryLabelForm
     ''' <param name="control"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Private Function ControlComGetter(ByVal control As IControlEx) As String
+    Private Function GetControlValue(ByVal control As IControlEx) As String
         ' Types must match exactly, so a subclass of one of these controls falls through and
         ' returns "".
         If control.GetType.Equals(GetType(EditText)) Then
@@ -465,7 +465,7 @@ Partial Public Class DeliveryLabelForm
     ''' フォームクローズ時
     ''' </summary>
     ''' <remarks></remarks>
-    Private Sub Frm420107M01P02V01_FormClosed(sender As System.Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub DeliveryLabelForm_FormClosed(sender As System.Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' The timer is stopped so its ticks do not keep running against a form that has been
         ' closed.
         Timer1.Enabled = False
@@ -477,7 +477,7 @@ Partial Public Class DeliveryLabelForm
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub Frm420107M03P01V01_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub DeliveryLabelForm_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' Only the Control modifier is tested, so Ctrl+Shift+A also ticks chkAll.
         If e.KeyCode = Keys.A AndAlso (e.KeyData And Keys.Control) = Keys.Control Then
             chkAll.Checked = True

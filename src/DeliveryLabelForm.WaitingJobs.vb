@@ -447,7 +447,7 @@ Partial Class DeliveryLabelForm
 
                 Dim LenCol As Integer = Wt_dt.Columns.Count
                 Dim oValues As New List(Of Object)(LenCol)
-                Dim frg_i As Integer = 0
+                Dim Prog_percent As Integer = 0
                 Dim Prog_j As Integer
                 Dim Prog_line As Integer = -1
                 Dim ErrKey As New List(Of String)
@@ -546,9 +546,9 @@ Partial Class DeliveryLabelForm
                             End If
 
                             Prog_j = i + 1
-                            frg_i = Prog_j * 100 \ Wt_dt.Rows.Count
-                            If frg_i \ 10 <> Prog_line Then
-                                Prog_line = frg_i \ 10
+                            Prog_percent = Prog_j * 100 \ Wt_dt.Rows.Count
+                            If Prog_percent \ 10 <> Prog_line Then
+                                Prog_line = Prog_percent \ 10
                                 argWtingForm.SetMessage("顧客マスタ登録中．．．" & (Prog_line * 10).ToString & "%")
                             End If
                         Next
@@ -568,9 +568,9 @@ Partial Class DeliveryLabelForm
                             If dtKokyakuKeyKanriNo = String.Empty Or dtKokyaku.Rows.Count < 1 Then    ' 新規登録
                                 T070CliMst.InsertData(sdt, dr, m_KokyakuInsertCount, m_KokyakuInsertSuccess, m_KokyakuInsertError)
                                 Prog_j = i + 1
-                                frg_i = Prog_j * 100 \ Wt_dt.Rows.Count
-                                If frg_i \ 10 <> Prog_line Then
-                                    Prog_line = frg_i \ 10
+                                Prog_percent = Prog_j * 100 \ Wt_dt.Rows.Count
+                                If Prog_percent \ 10 <> Prog_line Then
+                                    Prog_line = Prog_percent \ 10
                                     argWtingForm.SetMessage("顧客マスタ登録中．．．" & (Prog_line * 10).ToString & "%")
                                 End If
                             End If
@@ -583,9 +583,9 @@ Partial Class DeliveryLabelForm
                         Dim dr As DataRow = Wt_dt.Rows(i)
                         T070CliMst.InsertData(sdt, dr, m_KokyakuInsertCount, m_KokyakuInsertSuccess, m_KokyakuInsertError)
                         Prog_j = i + 1
-                        frg_i = Prog_j * 100 \ Wt_dt.Rows.Count
-                        If frg_i \ 10 <> Prog_line Then
-                            Prog_line = frg_i \ 10
+                        Prog_percent = Prog_j * 100 \ Wt_dt.Rows.Count
+                        If Prog_percent \ 10 <> Prog_line Then
+                            Prog_line = Prog_percent \ 10
                             argWtingForm.SetMessage("顧客マスタ登録中．．．" & (Prog_line * 10).ToString & "%")
                         End If
                     Next
