@@ -38,7 +38,7 @@ Partial Public Class DeliveryLabelForm
 
         'ゴミ検索中の処理分岐なし
 
-        If CType(chkGomi, CheckBox).Checked Then
+        If chkGomi.Checked Then
 
         End If
         'ゴミ検索中の削除処理分岐なし
@@ -49,14 +49,14 @@ Partial Public Class DeliveryLabelForm
             Dim rowCnt As Integer = Me.frgGrid.GetSelectCount()
             ' Button states are recomputed only for edits in column 1. Edits in other columns only
             ' mark the row as updated.
-            CType(Me.lblSelectedCnt, Label).Text = String.Format("選択件数：{0}", rowCnt.ToString("#,##0"))
+            Me.lblSelectedCnt.Text = String.Format("選択件数：{0}", rowCnt.ToString("#,##0"))
 
             '選択件数でアクティベートを切り替える
             If rowCnt > 0 Then
 
                 ' Outside the trash view, 元に戻す keeps its previous state while rows are selected.
                 ' With zero rows selected, it is always disabled.
-                If CType(chkGomi, CheckBox).Checked Then
+                If chkGomi.Checked Then
                     SetButtonEnable("元に戻す", True)
                 End If
 
@@ -181,13 +181,13 @@ Partial Public Class DeliveryLabelForm
     Private Sub frgGrid_AfterSelChange(ByVal sender As Object, ByVal e As System.EventArgs) Handles frgGrid.AfterSelChange
 
         '選択件数を表示
-        CType(Me.lblSelectedCnt, Label).Text = String.Format("選択件数：{0}", Me.frgGrid.GetSelectCount().ToString("#,##0"))
+        Me.lblSelectedCnt.Text = String.Format("選択件数：{0}", Me.frgGrid.GetSelectCount().ToString("#,##0"))
 
         '選択件数でアクティベートを切り替える
         If Me.frgGrid.GetSelectCount > 0 Then
 
             ' This block mirrors the one in frgGrid_AfterEdit. Change both blocks together.
-            If CType(chkGomi, CheckBox).Checked Then
+            If chkGomi.Checked Then
                 SetButtonEnable("元に戻す", True)
             End If
 
@@ -749,15 +749,15 @@ Partial Public Class DeliveryLabelForm
 
                 ' Only the emptiness test uses the trimmed text. The lookup below receives the
                 ' text as typed.
-                If CType(txtTODOKE_GROUP_CD, TextBox).Text.Trim() = String.Empty Then
-                    CType(lblTODOKE_GROUP_NM, Label).Text = String.Empty
+                If txtTODOKE_GROUP_CD.Text.Trim() = String.Empty Then
+                    lblTODOKE_GROUP_NM.Text = String.Empty
                 Else
-                    groupNm = T070GrpDlivryPlcMst.GetTodokeGroupNm(CType(txtTODOKE_GROUP_CD, TextBox).Text)
+                    groupNm = T070GrpDlivryPlcMst.GetTodokeGroupNm(txtTODOKE_GROUP_CD.Text)
 
                     ' An unknown code clears the name label and returns False, which marks the
                     ' control as invalid.
                     If groupNm = String.Empty Then
-                        CType(lblTODOKE_GROUP_NM, Label).Text = String.Empty
+                        lblTODOKE_GROUP_NM.Text = String.Empty
                         Dim msgnum As String = "E0742019004"
                         Dim ErrorMsg() As String = {"お届け先グループコード"}
 
@@ -765,7 +765,7 @@ Partial Public Class DeliveryLabelForm
 
                         Return False
                     Else
-                        CType(lblTODOKE_GROUP_NM, Label).Text = T070GrpDlivryPlcMst.GetTodokeGroupNm(CType(txtTODOKE_GROUP_CD, TextBox).Text)
+                        lblTODOKE_GROUP_NM.Text = T070GrpDlivryPlcMst.GetTodokeGroupNm(txtTODOKE_GROUP_CD.Text)
                     End If
                 End If
 

@@ -408,7 +408,7 @@ Partial Public Class DeliveryLabelForm
 
         '-- 2010/07/09 カタログ情報取込対応 START ----------------------
         '選択カラムのチェックボックスと全選択チェックボックスの紐づけ
-        frgGrid.AllCheckBox = CType(chkAll, Windows.Forms.CheckBox)
+        frgGrid.AllCheckBox = chkAll
         '-- 2010/07/09 カタログ情報取込対応 END   ----------------------
         '前回項目初期化
         ClearControlsValue()

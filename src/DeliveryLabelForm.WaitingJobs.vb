@@ -459,7 +459,7 @@ Partial Class DeliveryLabelForm
 
                 For i As Integer = 0 To frgGrid.Rows.Count - 1
                     ' A row counts as selected only when the cell's text is exactly "True".
-                    If CStr(frgGrid(i, "選択")).ToString.Equals("True") Then
+                    If CStr(frgGrid(i, "選択")).Equals("True") Then
 
                         ' フィルター内で使用する管理番号
                         Dim fvGridKanriNo As KanriNoRowFilter = New KanriNoRowFilter()
