@@ -93,9 +93,9 @@ Partial Public Class DeliveryLabelForm
             ' confirmations.
             If startCellKANRI_NO <> "" And endCellKANRI_NO <> "" Then
                 Dim sProID As String = String.Empty
-                Dim ret1 As Boolean = T070XclCtl.LockRec("420107M01P02V01",
-                                                         "3",
-                                                         "3",
+                Dim ret1 As Boolean = T070XclCtl.LockRec(MAIN_PG_ID,
+                                                         Sakujo_PG_ID,
+                                                         Sakujo_Kbn,
                                                          startCellKANRI_NO,
                                                          endCellKANRI_NO,
                                                          sProID)
@@ -280,8 +280,8 @@ Partial Public Class DeliveryLabelForm
 
             Dim errMsg As String = String.Empty
             '排他制御レコードに対する操作
-            Dim ret As Boolean = T070XclCtl.UnLockRec("420107M01P02V01",
-                                                      "3",
+            Dim ret As Boolean = T070XclCtl.UnLockRec(MAIN_PG_ID,
+                                                      Sakujo_PG_ID,
                                                       errMsg)
             If ret = False Then
                 MessageBox.Show(errMsg, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -6,7 +6,6 @@ Imports appF = jp.pelrora.LabelPrintClient.Z01I01V01.Utility.AppFramework
 Imports Frm420107Z01T01V02 = jp.pelrora.LabelPrintClient.Z01T01V02.Forms.Frm420107Z01T01V02
 Imports cst = jp.pelrora.LabelPrintClient.Z01I01V01.Entity.T070Constants
 Imports msgcst = jp.pelrora.LabelPrintClient.Z01I01V01.Utility.MessageConstants
-Imports SearchCon = jp.pelrora.LabelPrintClient.Z01I01V01.Entity.T070XclCtl
 Imports Byd.Connection
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.Entity
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.Utility
@@ -412,14 +411,14 @@ Partial Public Class DeliveryLabelForm
     '配達状況@1照会処理
     Private Sub frgGrid_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs)
         Dim htInfo As HitTestInfo
-        Dim backupStr As String
+        Dim strKanriNo As String
 
         Dim masterStr As String
-        Dim strPDKB As String
-        Dim strImage As String
+        Dim strKeyTo As String
+        Dim strKeyFrom As String
 
         Dim blnLock As Boolean
-        Dim strKey As String
+        Dim strLockMsg As String
 
         Dim masterData As CellRange
 
@@ -472,15 +471,15 @@ Partial Public Class DeliveryLabelForm
                                 ' stored.
                                 System.Diagnostics.Process.Start(Me.CreateHyperLinkUrl(New String() {masterStr}))
 
-                                ' The trimmed kanri_no of the clicked row is used both as the
-                                ' image and the key argument of LockRec.
-                                backupStr = ReplaceNullValueAsString(Me.frgGrid(htInfo.Row, "kanri_no"), String.Empty).Trim()
+                                ' The trimmed kanri_no of the clicked row is both ends of the
+                                ' locked key range.
+                                strKanriNo = ReplaceNullValueAsString(Me.frgGrid(htInfo.Row, "kanri_no"), String.Empty).Trim()
 
-                                strImage = backupStr
-                                strPDKB = backupStr
-                                strKey = String.Empty
+                                strKeyFrom = strKanriNo
+                                strKeyTo = strKanriNo
+                                strLockMsg = String.Empty
                                 'ロック
-                                blnLock = SearchCon.LockRec("420107M01P02V01", "9", "2", strImage, strPDKB, strKey)
+                                blnLock = T070XclCtl.LockRec(MAIN_PG_ID, Tracking_PG_ID, Kosin_Kbn, strKeyFrom, strKeyTo, strLockMsg)
 
                                 ' A Return inside Try still runs Finally, which unlocks only when
                                 ' the lock was taken.
@@ -546,7 +545,7 @@ Partial Public Class DeliveryLabelForm
                                             ' The stored record is updated before the grid cells,
                                             ' so a failure in the grid update below does not undo
                                             ' the database update.
-                                            T070DpcPlnTrxHer.UpdateTracking(Da, dt, backupStr)
+                                            T070DpcPlnTrxHer.UpdateTracking(Da, dt, strKanriNo)
 
                                             With Me.frgGrid
 
@@ -636,7 +635,7 @@ Partial Public Class DeliveryLabelForm
             ' statements, and unlocks only when this click took the lock. It uses the same program
             ' id and "9" that were passed to LockRec.
             If blnLock Then
-                blnLock = SearchCon.UnLockRec("420107M01P02V01", "9", ErrMsg)
+                blnLock = T070XclCtl.UnLockRec(MAIN_PG_ID, Tracking_PG_ID, ErrMsg)
                 If Not blnLock Then
                     MessageBox.Show(ErrMsg, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If

@@ -203,7 +203,7 @@ Partial Public Class DeliveryLabelForm
         '-- 2014/03/26 UPT END -
 
         '-- 2011/01/06 upd start --
-        FormID = "420107M01P02V01"
+        FormID = FORM_ID_0
         '-- 2011/01/06 upd end --
 
         ' デザイナの Initialize に記載していた処理（グリッド定義）を移動

@@ -104,7 +104,7 @@ Partial Public Class DeliveryLabelForm
                     ' over no rows and commits.
                     If Not minKanriNo = "" And Not maxKanriNo = "" Then
                         lockMesg = String.Empty
-                        flg = Entity.T070XclCtl.LockRec("420107M01P02V01", "4", "2", minKanriNo, maxKanriNo, lockMesg)
+                        flg = Entity.T070XclCtl.LockRec(MAIN_PG_ID, Modosi_PG_ID, Kosin_Kbn, minKanriNo, maxKanriNo, lockMesg)
                         If Not flg Then
                             MessageBox.Show(lockMesg, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             ' Exit Sub inside the Try still runs the Finally, so ExecuteExists
@@ -188,7 +188,7 @@ Partial Public Class DeliveryLabelForm
 
                     'ロック解除
                     lockMesg = String.Empty
-                    flg = Entity.T070XclCtl.UnLockRec("420107M01P02V01", "4", lockMesg)
+                    flg = Entity.T070XclCtl.UnLockRec(MAIN_PG_ID, Modosi_PG_ID, lockMesg)
                     If Not flg Then
                         MessageBox.Show(lockMesg, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End If
@@ -225,7 +225,7 @@ Partial Public Class DeliveryLabelForm
 
                 If Not minKanriNo1 = "" And Not maxKanriNo1 = "" Then
                     lockMesg = String.Empty
-                    flg = Entity.T070XclCtl.LockRec("420107M01P02V01", "4", "2", minKanriNo1, maxKanriNo1, lockMesg)
+                    flg = Entity.T070XclCtl.LockRec(MAIN_PG_ID, Modosi_PG_ID, Kosin_Kbn, minKanriNo1, maxKanriNo1, lockMesg)
                     If Not flg Then
                         MessageBox.Show(lockMesg, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Exit Sub
@@ -463,7 +463,7 @@ Partial Public Class DeliveryLabelForm
                 End If
                 'ロック解除
                 lockMesg = String.Empty
-                flg = Entity.T070XclCtl.UnLockRec("420107M01P02V01", "4", lockMesg)
+                flg = Entity.T070XclCtl.UnLockRec(MAIN_PG_ID, Modosi_PG_ID, lockMesg)
                 If Not flg Then
                     MessageBox.Show(lockMesg, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If

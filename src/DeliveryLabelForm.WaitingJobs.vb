@@ -247,8 +247,8 @@ Partial Class DeliveryLabelForm
             seq_from = "000000000000000000000000"
             seq_to = "ZZZZZZZZZZZZZZZZZZZZZZZZ"
             'データをロック
-            LockResult = T070XclCtl.LockRec("420107M01P02V01", "5", _
-                               "2", seq_from, seq_to, _
+            LockResult = T070XclCtl.LockRec(MAIN_PG_ID, NetShokai_PG_ID, _
+                               Kosin_Kbn, seq_from, seq_to, _
                                T070XclCtlLockResultMessage)
             If Not LockResult Then
                 MessageBox.Show(T070XclCtlLockResultMessage, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -273,7 +273,7 @@ Partial Class DeliveryLabelForm
 
             'データをアンロック
             UnLockResultMessage = String.Empty
-            If Not T070XclCtl.UnLockRec("420107M01P02V01", "5", UnLockResultMessage) Then
+            If Not T070XclCtl.UnLockRec(MAIN_PG_ID, NetShokai_PG_ID, UnLockResultMessage) Then
                 MessageBox.Show(UnLockResultMessage, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
 
