@@ -3,14 +3,6 @@ Partial Class DeliveryLabelForm
 
     Friend WithEvents pnlHead As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.CollapsePanel
     Friend WithEvents grpHead As System.Windows.Forms.GroupBox
-    Friend WithEvents EditText4 As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.EditText
-    Friend WithEvents LabelEx6 As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.LabelEx
-    Friend WithEvents EditText3 As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.EditText
-    Friend WithEvents LabelEx5 As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.LabelEx
-    Friend WithEvents EditText2 As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.EditText
-    Friend WithEvents LabelEx2 As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.LabelEx
-    Friend WithEvents CheckBoxEx2 As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.CheckBoxEx
-    Friend WithEvents CheckBoxEx1 As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.CheckBoxEx
     Friend WithEvents chkGomi As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.CheckBoxEx
     Friend WithEvents chklIraiKbn As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.CheckBoxEx
     Friend WithEvents txtTel As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.EditText

@@ -97,8 +97,6 @@ Partial Public Class DeliveryLabelForm
 
     End Sub
 
-    Private Property rdoNoColdStorage As Object
-
     ''' <summary>
     ''' コントロールを初期化します。
     ''' </summary>

@@ -73,11 +73,6 @@ Partial Public Class DeliveryLabelForm
     Friend WithEvents chkHAITATSUSHITEI_SBT2 As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.CheckBoxEx
     Friend WithEvents chkHAITATSUSHITEI_SBT3 As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.CheckBoxEx
     Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
-    ''' <summary>
-    ''' Radio buttons exclude each other only within the same parent container. Each _0, _1 and
-    ''' _2 set needs a container of its own, or a choice in one set would clear the choice in
-    ''' another.
-    ''' </summary>
     Friend WithEvents rdoEnabledaibikisokin_sagyo_ymd_2 As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.RadioButtonEx
     Friend WithEvents rdoEnabledaibikisokin_sagyo_ymd_1 As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.RadioButtonEx
     Friend WithEvents rdoEnabledaibikisokin_sagyo_ymd_0 As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.RadioButtonEx
@@ -89,10 +84,6 @@ Partial Public Class DeliveryLabelForm
     Friend WithEvents rdoEnablkhikiuke_sagyo_ymd_2 As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.RadioButtonEx
     Friend WithEvents rdoEnablkhikiuke_sagyo_ymd_1 As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.RadioButtonEx
     Friend WithEvents rdoEnablkhikiuke_sagyo_ymd_0 As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.RadioButtonEx
-    ''' <summary>
-    ''' A Windows Forms Timer raises Tick on the UI thread, so its handler may touch these
-    ''' controls directly, but the screen cannot respond while a long Tick handler runs.
-    ''' </summary>
     Friend WithEvents Timer1 As System.Windows.Forms.Timer
 
 
@@ -115,16 +106,8 @@ Partial Public Class DeliveryLabelForm
     ''' </summary>
     Public Const FORM_NM_2 As String = "発送履歴データ一覧（R-PS連携）"
 
-    ''' <summary>
-    ''' Object fields start as Nothing on each new form instance and stay Nothing until
-    ''' assigned, so anything that runs before the assignment must not dereference them.
-    ''' </summary>
     Private service As UnchinPrintEntity
     Private fnc As ShippingHistoryLogic
-    ''' <summary>
-    ''' Visual Basic checks Integer arithmetic by default, so counting past Integer.MaxValue
-    ''' (2,147,483,647) raises OverflowException instead of wrapping.
-    ''' </summary>
     Private SendDataCount As Integer
 
 #End Region
