@@ -612,7 +612,7 @@ Public Class UnchinPrintEntity
             dtsUnsou.Dispose()
 
             Dim dr As DataRow
-            Dim strKanriNo As String
+            Dim strPrintNo As String
             Dim strHaisoKbn As String
             Dim strDaibiki As String
             Dim strMotochaku_sbt As String
@@ -623,8 +623,8 @@ Public Class UnchinPrintEntity
                 dr = dtsData1.Rows(i)
 
                 '印字No
-                strKanriNo = Core.ReplaceNullValueAsString(dr.Item("print_no"), String.Empty).Trim
-                dtsData1.Rows(i).Item("print_no") = strKanriNo
+                strPrintNo = Core.ReplaceNullValueAsString(dr.Item("print_no"), String.Empty).Trim
+                dtsData1.Rows(i).Item("print_no") = strPrintNo
 
                 strMotochaku_sbt = Core.ReplaceNullValueAsString(dr.Item("motochaku_sbt"), String.Empty).Trim
                 strDaibiki = Core.ReplaceNullValueAsString(dr.Item("daibiki_sbt"), String.Empty).Trim
@@ -1402,7 +1402,7 @@ Public Class UnchinPrintEntity
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function GetSyuyakuData(ByVal syuyaku_kanri_no As String, ByVal yuso_kosu_syuyaku_no As String, _
-                                   ByVal del_kbn As String, ByVal argStartMode As Integer, ByVal TNoF As Boolean) As DataTable
+                                   ByVal del_kbn As String, ByVal argStartMode As Integer, ByVal argIgnoreStartMode As Boolean) As DataTable
         Dim res As New DataTable
 
         'SQLを組み立てその後格納する
@@ -1455,7 +1455,7 @@ Public Class UnchinPrintEntity
         '#1214　【関連】削除した場合に印刷後のデータだけを削除するべき
         'モードで制御
         '再移送された自動取消データを再移送wf等に残さない
-        If Not TNoF Then
+        If Not argIgnoreStartMode Then
             Select Case argStartMode
                 Case 0
                     '窓口
@@ -1886,8 +1886,8 @@ Public Class UnchinPrintEntity
 
                 Dim strCorCod As String = Core.ReplaceNullValueAsString(drwSitenrenkei.Rows(0).Item("fd_LbrCorCod").ToString, String.Empty)
                 Dim strOBsCod As String = Core.ReplaceNullValueAsString(drwSitenrenkei.Rows(0).Item("fd_LbrOBsCod").ToString, String.Empty)
-                Dim obj As Object = m_OfficeData.Item(strCorCod + "|" + strOBsCod)
-                If obj Is Nothing Then
+                Dim officeData As Object = m_OfficeData.Item(strCorCod + "|" + strOBsCod)
+                If officeData Is Nothing Then
                     Dim office As New T021Office
                     Dim dtsOfficeData As DataTable = office.GetT021OfficeData(strCorCod, strOBsCod)
                     If dtsOfficeData.Rows.Count > 0 Then
@@ -1899,7 +1899,7 @@ Public Class UnchinPrintEntity
                         yuPackUnchinParam.sashidashi_shiku_jis = String.Empty
                     End If
                 Else
-                    Dim dtrFromHash As DataRow = DirectCast(obj, DataRow)
+                    Dim dtrFromHash As DataRow = DirectCast(officeData, DataRow)
                     yuPackUnchinParam.sashidashi_ken_jis = Core.ReplaceNullValueAsString(dtrFromHash.Item("AllPfcCod"), String.Empty)
                     yuPackUnchinParam.sashidashi_shiku_jis = Core.ReplaceNullValueAsString(dtrFromHash.Item("CtyDivWadTwnVlgCod"), String.Empty)
                 End If
@@ -2003,9 +2003,9 @@ Public Class UnchinPrintEntity
         yuPackUnchinParam.motochaku_sbt = Core.ReplaceNullValueAsString(head.Item("motochaku_sbt"), String.Empty).Trim
 
         yuPackUnchinParam.oufuku_sbt = "0"
-        Dim fureySyukaYMD As String = Core.ReplaceNullValueAsString(head.Item("fukurosyuka_ymd"), String.Empty).Trim
+        Dim fukuroSyukaYMD As String = Core.ReplaceNullValueAsString(head.Item("fukurosyuka_ymd"), String.Empty).Trim
         Dim dte As DateTime = DateTime.Now
-        If DateTime.TryParseExact(fureySyukaYMD, {"yyyyMMdd", "yyyy/MM/dd"}, _
+        If DateTime.TryParseExact(fukuroSyukaYMD, {"yyyyMMdd", "yyyy/MM/dd"}, _
                                   CultureInfo.CurrentCulture, _
                                   DateTimeStyles.AssumeLocal, _
                                   dte) Then
