@@ -444,7 +444,7 @@ Public Class Sub420107M01P02V01_2
         strMailBody = strMailBody & Utility.Core.ReplaceNullValueAsString(drMstMailText.Item("mail_body_suffix"), String.Empty)
 
         'Outlookが利用可能で既定のメールクライアントの場合はOutlookを利用する
-        If CheckOulook() = True _
+        If CheckOutlook() = True _
                 AndAlso GetDefMailClient() = "Microsoft Outlook" Then
 
             '改行設定の置換
@@ -569,7 +569,7 @@ Public Class Sub420107M01P02V01_2
     ''' </summary>
     ''' <returns>Ture：マシンにOutLookがインストールされ利用可能である。
     ''' False：マシンにOutLookがインストールされていない、もしくは利用不能。</returns>
-    Private Function CheckOulook() As Boolean
+    Private Function CheckOutlook() As Boolean
         Try
             ' Creating the application object is the availability test. Any failure, such as
             ' Outlook not being installed, returns False.

@@ -123,7 +123,7 @@ Public Class Sub420107M01P02V01_4
         If Not CheckGroup() Then Return
         ' This message only informs the user; the copy still runs after it is closed.
         If Me.IsYuMailandKikakugai Then MessageBox.Show(MessageManger.GetMessage("I0742010051"), "情報", MessageBoxButtons.OK, MessageBoxIcon.Information)
-        Dim servie As New UnchinPrintEntity
+        Dim copyService As New UnchinPrintEntity
         ' With an empty box the count stays at 1. MaxLength 3 keeps a typed count at 999 or below.
         If Not String.IsNullOrEmpty(txtCopyCnt.Text) Then
             intCopyCount = Integer.Parse(txtCopyCnt.Text)
@@ -131,7 +131,7 @@ Public Class Sub420107M01P02V01_4
         ' The slashes are stripped so the date reaches CopyData as plain digits, e.g. "2012/07/27"
         ' becomes "20120727". The slot is "01" for morning and "02" for afternoon. IIf returns
         ' Object, so ToString is needed under Option Strict.
-        servie.CopyData(lstKANRI_NO, txtHAISOYOTEIDD_YMD.Text.Replace("/", String.Empty), IIf(rdoHAISOYOTEITIME_KBN_01.Checked, "01", "02").ToString, intCopyCount, StartMode)
+        copyService.CopyData(lstKANRI_NO, txtHAISOYOTEIDD_YMD.Text.Replace("/", String.Empty), IIf(rdoHAISOYOTEITIME_KBN_01.Checked, "01", "02").ToString, intCopyCount, StartMode)
         '20120727 upd end
         MessageBox.Show(MessageManger.GetMessage("I0742010024", DataName), "情報", MessageBoxButtons.OK, MessageBoxIcon.Information)
         ' Setting DialogResult closes the dialog and returns OK to the ShowDialog caller.

@@ -219,7 +219,7 @@ Public Class Sub420107M01P02V01_5
             End Using
 
             '実データの取込処理（該当社内シーケンスのレコード更新により取り込みを行う。）
-            Using rader As New System.IO.StreamReader(Me.txtPath.Text, enc)
+            Using reader As New System.IO.StreamReader(Me.txtPath.Text, enc)
                 Try
                     ' All lines are updated inside one transaction. The first line whose
                     ' update returns False stops the loop, and everything is rolled back.
@@ -229,12 +229,12 @@ Public Class Sub420107M01P02V01_5
                         dAccess.BeginTransaction()
 
                         'ループでデータ読込み
-                        While rader.Peek() > -1
+                        While reader.Peek() > -1
                             'Array変数の初期化
                             Dim splitResult() As String = Nothing
 
                             '1行読み込み
-                            Dim strLine As String = rader.ReadLine()
+                            Dim strLine As String = reader.ReadLine()
 
                             'Vista対応
                             strLine = Utility.Core.strVistaMojiOkikaeru(strLine)
@@ -287,7 +287,7 @@ Public Class Sub420107M01P02V01_5
 
                 Finally
                     'ファイル閉じる
-                    rader.Close()
+                    reader.Close()
                 End Try
             End Using
 

@@ -1,7 +1,7 @@
 ' Stand-in for the Outlook primary interop assembly (Microsoft.Office.Interop.Outlook) and the mail client
 ' behind it. There is no COM here: ApplicationClass is a plain class, and a mail item's Save writes the mail as a
 ' file into the same mail folder as the MAPI stand-in (AxMSMAPI.vb). Under Mono Marshal.ReleaseComObject refuses
-' a non-COM object, so the caller's availability check (Sub420107M01P02V01_2.CheckOulook) answers False and the
+' a non-COM object, so the caller's availability check (Sub420107M01P02V01_2.CheckOutlook) answers False and the
 ' mails go the MAPI way.
 
 Namespace Microsoft.Office.Interop.Outlook
