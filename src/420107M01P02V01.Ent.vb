@@ -338,35 +338,35 @@ Public Class UnchinPrintEntity
         End If
 
         '書留作成日
-        If CStr(row.Item("Enablekhikiukemake_ymd").ToString) = "0" Then
+        If row.Item("Enablekhikiukemake_ymd").ToString = "0" Then
             '作成日ブランク
             strQuery.AppendLine(" AND khikiukemake_ymd IS NULL")
-        ElseIf CStr(row.Item("Enablekhikiukemake_ymd").ToString) = "1" Then
+        ElseIf row.Item("Enablekhikiukemake_ymd").ToString = "1" Then
             '作成日入力有り
             strQuery.AppendLine(" AND khikiukemake_ymd IS NOT NULL")
         End If
         '書留作成作業日
-        If CStr(row.Item("Enablkhikiuke_sagyo_ymd").ToString) = "0" Then
+        If row.Item("Enablkhikiuke_sagyo_ymd").ToString = "0" Then
             '作成作業日ブランク
             strQuery.AppendLine(" AND khikiuke_sagyo_ymd IS NULL")
-        ElseIf CStr(row.Item("Enablkhikiuke_sagyo_ymd").ToString) = "1" Then
+        ElseIf row.Item("Enablkhikiuke_sagyo_ymd").ToString = "1" Then
             '作成作業日入力有り
             strQuery.AppendLine(" AND khikiuke_sagyo_ymd IS NOT NULL")
         End If
         '廃棄作成作業日
-        If CStr(row.Item("Enablehaikan_sagyo_ymd").ToString) = "0" Then
+        If row.Item("Enablehaikan_sagyo_ymd").ToString = "0" Then
             '作成作業日ブランク
             strQuery.AppendLine(" AND haikan_sagyo_ymd IS NULL")
-        ElseIf CStr(row.Item("Enablehaikan_sagyo_ymd").ToString) = "1" Then
+        ElseIf row.Item("Enablehaikan_sagyo_ymd").ToString = "1" Then
             '作成作業日入力有り
             strQuery.AppendLine(" AND haikan_sagyo_ymd IS NOT NULL")
         End If
 
         '代引き作成作業日
-        If CStr(row.Item("Enabledaibikisokin_sagyo_ymd").ToString) = "0" Then
+        If row.Item("Enabledaibikisokin_sagyo_ymd").ToString = "0" Then
             '作成作業日ブランク
             strQuery.AppendLine(" AND daibikisokin_sagyo_ymd IS NULL")
-        ElseIf CStr(row.Item("Enabledaibikisokin_sagyo_ymd").ToString) = "1" Then
+        ElseIf row.Item("Enabledaibikisokin_sagyo_ymd").ToString = "1" Then
             '作成作業日入力有り
             strQuery.AppendLine(" AND daibikisokin_sagyo_ymd IS NOT NULL")
         End If

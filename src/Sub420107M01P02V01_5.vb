@@ -351,7 +351,7 @@ Public Class Sub420107M01P02V01_5
                         Return False
                     End If
                     '全項目チェックはMapChkを使用
-                    argSokinDate = argSplitResult(1).ToString
+                    argSokinDate = argSplitResult(1)
 
                 Case "2"
                     'データ行の項目数
