@@ -101,8 +101,8 @@ Public Class Sub420107M01P02V01_5
 
             Dim errMsg As String = String.Empty
             'データのロック
-            If T070XclCtl.LockRec("420107M01P02V01", _
-                                  "8", _
+            If T070XclCtl.LockRec(DeliveryLabelForm.MAIN_PG_ID, _
+                                  DeliveryLabelForm.MATOME_PG_ID, _
                                   "2",
                                   lowKey, _
                                   hiKey, _
@@ -305,8 +305,8 @@ Public Class Sub420107M01P02V01_5
             Dim errMsg As String = String.Empty
 
             'データのアンロック
-            If T070XclCtl.UnLockRec("420107M01P02V01", _
-                                  "8", _
+            If T070XclCtl.UnLockRec(DeliveryLabelForm.MAIN_PG_ID, _
+                                  DeliveryLabelForm.MATOME_PG_ID, _
                                   errMsg) = False Then
                 MessageBox.Show(errMsg, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
