@@ -101,8 +101,8 @@ Public Class Sub420107M01P02V01_5
 
             Dim errMsg As String = String.Empty
             'データのロック
-            If T070XclCtl.LockRec("420107M01P02V01", _
-                                  "8", _
+            If T070XclCtl.LockRec(DeliveryLabelForm.MAIN_PG_ID, _
+                                  DeliveryLabelForm.MATOME_PG_ID, _
                                   "2",
                                   lowKey, _
                                   hiKey, _
@@ -219,7 +219,7 @@ Public Class Sub420107M01P02V01_5
             End Using
 
             '実データの取込処理（該当社内シーケンスのレコード更新により取り込みを行う。）
-            Using rader As New System.IO.StreamReader(Me.txtPath.Text, enc)
+            Using reader As New System.IO.StreamReader(Me.txtPath.Text, enc)
                 Try
                     ' All lines are updated inside one transaction. The first line whose
                     ' update returns False stops the loop, and everything is rolled back.
@@ -229,12 +229,12 @@ Public Class Sub420107M01P02V01_5
                         dAccess.BeginTransaction()
 
                         'ループでデータ読込み
-                        While rader.Peek() > -1
+                        While reader.Peek() > -1
                             'Array変数の初期化
                             Dim splitResult() As String = Nothing
 
                             '1行読み込み
-                            Dim strLine As String = rader.ReadLine()
+                            Dim strLine As String = reader.ReadLine()
 
                             'Vista対応
                             strLine = Utility.Core.strVistaMojiOkikaeru(strLine)
@@ -287,7 +287,7 @@ Public Class Sub420107M01P02V01_5
 
                 Finally
                     'ファイル閉じる
-                    rader.Close()
+                    reader.Close()
                 End Try
             End Using
 
@@ -305,8 +305,8 @@ Public Class Sub420107M01P02V01_5
             Dim errMsg As String = String.Empty
 
             'データのアンロック
-            If T070XclCtl.UnLockRec("420107M01P02V01", _
-                                  "8", _
+            If T070XclCtl.UnLockRec(DeliveryLabelForm.MAIN_PG_ID, _
+                                  DeliveryLabelForm.MATOME_PG_ID, _
                                   errMsg) = False Then
                 MessageBox.Show(errMsg, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
@@ -351,7 +351,7 @@ Public Class Sub420107M01P02V01_5
                         Return False
                     End If
                     '全項目チェックはMapChkを使用
-                    argSokinDate = argSplitResult(1).ToString
+                    argSokinDate = argSplitResult(1)
 
                 Case "2"
                     'データ行の項目数
