@@ -103,7 +103,7 @@ Public Class Sub420107M01P02V01_5
             'データのロック
             If T070XclCtl.LockRec(DeliveryLabelForm.MAIN_PG_ID, _
                                   DeliveryLabelForm.MATOME_PG_ID, _
-                                  "2",
+                                  DeliveryLabelForm.Kosin_Kbn,
                                   lowKey, _
                                   hiKey, _
                                   errMsg) = False Then
