@@ -15,13 +15,13 @@ Partial Class DeliveryLabelForm
         Me.btnYMD_TO = New jp.pelrora.LabelPrintClient.Z01I01V01.Controls.FunctionButton
         Me.btnSHOHIN_NM = New jp.pelrora.LabelPrintClient.Z01I01V01.Controls.FunctionButton
         Me.LabelEx8 = New jp.pelrora.LabelPrintClient.Z01I01V01.Controls.LabelEx
-        Me.CustomerNameLabel = New jp.pelrora.LabelPrintClient.Z01I01V01.Controls.LabelEx
+        Me.lblKOKYAKU_NM = New jp.pelrora.LabelPrintClient.Z01I01V01.Controls.LabelEx
         Me.txtYMD_FR = New jp.pelrora.LabelPrintClient.Z01I01V01.Controls.EditDate
-        Me.CustomerNameInput = New jp.pelrora.LabelPrintClient.Z01I01V01.Controls.EditText
+        Me.txtKOKYAKU_NM = New jp.pelrora.LabelPrintClient.Z01I01V01.Controls.EditText
         Me.txtYMD_TO = New jp.pelrora.LabelPrintClient.Z01I01V01.Controls.EditDate
         Me.cmbLOGIN_USER_ID = New jp.pelrora.LabelPrintClient.Z01I01V01.Controls.DropDown
         Me.cmbHIDUKE_KBN = New jp.pelrora.LabelPrintClient.Z01I01V01.Controls.DropDown
-        Me.CustomerNameButton = New jp.pelrora.LabelPrintClient.Z01I01V01.Controls.FunctionButton
+        Me.btnKOKYAKU_NM = New jp.pelrora.LabelPrintClient.Z01I01V01.Controls.FunctionButton
         Me.LabelEx7 = New jp.pelrora.LabelPrintClient.Z01I01V01.Controls.LabelEx
         Me.lblLOGIN_USER_ID = New jp.pelrora.LabelPrintClient.Z01I01V01.Controls.LabelEx
         Me.lblSHOHIN_NM = New jp.pelrora.LabelPrintClient.Z01I01V01.Controls.LabelEx
@@ -54,7 +54,7 @@ Partial Class DeliveryLabelForm
         Me.rdoEnablkhikiuke_sagyo_ymd_2 = New jp.pelrora.LabelPrintClient.Z01I01V01.Controls.RadioButtonEx
         Me.rdoEnablkhikiuke_sagyo_ymd_1 = New jp.pelrora.LabelPrintClient.Z01I01V01.Controls.RadioButtonEx
         Me.rdoEnablkhikiuke_sagyo_ymd_0 = New jp.pelrora.LabelPrintClient.Z01I01V01.Controls.RadioButtonEx
-        Me.CustomerZipInput = New jp.pelrora.LabelPrintClient.Z01I01V01.Controls.MaskedEditText
+        Me.txtKOKYAKU_ZIP = New jp.pelrora.LabelPrintClient.Z01I01V01.Controls.MaskedEditText
         Me.lblEnabledaibikisokin_sagyo_ymd = New jp.pelrora.LabelPrintClient.Z01I01V01.Controls.LabelEx
         Me.lblEnablehaikan_sagyo_ymd = New jp.pelrora.LabelPrintClient.Z01I01V01.Controls.LabelEx
         Me.lblEnablekhikiukemake_ymd = New jp.pelrora.LabelPrintClient.Z01I01V01.Controls.LabelEx
@@ -145,11 +145,11 @@ Partial Class DeliveryLabelForm
         CType(Me.btnYMD_TO, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.btnSHOHIN_NM, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.LabelEx8, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.CustomerNameLabel, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.lblKOKYAKU_NM, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.txtYMD_FR, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.CustomerNameInput, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtKOKYAKU_NM, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.txtYMD_TO, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.CustomerNameButton, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.btnKOKYAKU_NM, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.LabelEx7, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.lblLOGIN_USER_ID, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.lblSHOHIN_NM, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -239,13 +239,13 @@ Partial Class DeliveryLabelForm
         Me.grpHead.Controls.Add(Me.btnYMD_TO)
         Me.grpHead.Controls.Add(Me.btnSHOHIN_NM)
         Me.grpHead.Controls.Add(Me.LabelEx8)
-        Me.grpHead.Controls.Add(Me.CustomerNameLabel)
+        Me.grpHead.Controls.Add(Me.lblKOKYAKU_NM)
         Me.grpHead.Controls.Add(Me.txtYMD_FR)
-        Me.grpHead.Controls.Add(Me.CustomerNameInput)
+        Me.grpHead.Controls.Add(Me.txtKOKYAKU_NM)
         Me.grpHead.Controls.Add(Me.txtYMD_TO)
         Me.grpHead.Controls.Add(Me.cmbLOGIN_USER_ID)
         Me.grpHead.Controls.Add(Me.cmbHIDUKE_KBN)
-        Me.grpHead.Controls.Add(Me.CustomerNameButton)
+        Me.grpHead.Controls.Add(Me.btnKOKYAKU_NM)
         Me.grpHead.Controls.Add(Me.LabelEx7)
         Me.grpHead.Controls.Add(Me.lblLOGIN_USER_ID)
         Me.grpHead.Controls.Add(Me.lblSHOHIN_NM)
@@ -337,17 +337,17 @@ Partial Class DeliveryLabelForm
         Me.LabelEx8.Text = "～"
         Me.LabelEx8.Value = "～"
         '
-        'CustomerNameLabel
+        'lblKOKYAKU_NM
         '
-        Me.CustomerNameLabel.AutoSize = True
-        Me.CustomerNameLabel.Group = CType(0, Short)
-        Me.CustomerNameLabel.GuideText = Nothing
-        Me.CustomerNameLabel.Location = New System.Drawing.Point(15, 97)
-        Me.CustomerNameLabel.Name = "lblKOKYAKU_NM"
-        Me.CustomerNameLabel.Size = New System.Drawing.Size(41, 12)
-        Me.CustomerNameLabel.TabIndex = 103
-        Me.CustomerNameLabel.Text = "顧客名"
-        Me.CustomerNameLabel.Value = "顧客名"
+        Me.lblKOKYAKU_NM.AutoSize = True
+        Me.lblKOKYAKU_NM.Group = CType(0, Short)
+        Me.lblKOKYAKU_NM.GuideText = Nothing
+        Me.lblKOKYAKU_NM.Location = New System.Drawing.Point(15, 97)
+        Me.lblKOKYAKU_NM.Name = "lblKOKYAKU_NM"
+        Me.lblKOKYAKU_NM.Size = New System.Drawing.Size(41, 12)
+        Me.lblKOKYAKU_NM.TabIndex = 103
+        Me.lblKOKYAKU_NM.Text = "顧客名"
+        Me.lblKOKYAKU_NM.Value = "顧客名"
         '
         'txtYMD_FR
         '
@@ -370,24 +370,24 @@ Partial Class DeliveryLabelForm
         Me.txtYMD_FR.TabIndex = 2
         Me.txtYMD_FR.Value = ""
         '
-        'CustomerNameInput
+        'txtKOKYAKU_NM
         '
-        Me.CustomerNameInput.AllowSpace = False
-        Me.CustomerNameInput.BackColor = System.Drawing.Color.White
-        Me.CustomerNameInput.BgColor = System.Drawing.Color.White
-        Me.CustomerNameInput.CanCustomilze = True
-        Me.CustomerNameInput.FocusColor = System.Drawing.Color.LightBlue
-        Me.CustomerNameInput.Format = Nothing
-        Me.CustomerNameInput.Group = CType(1, Short)
-        Me.CustomerNameInput.GuideText = Nothing
-        Me.CustomerNameInput.HighLightText = True
-        Me.CustomerNameInput.IsRequired = False
-        Me.CustomerNameInput.LinkLabelControl = Nothing
-        Me.CustomerNameInput.Location = New System.Drawing.Point(87, 93)
-        Me.CustomerNameInput.Name = "txtKOKYAKU_NM"
-        Me.CustomerNameInput.Size = New System.Drawing.Size(194, 19)
-        Me.CustomerNameInput.TabIndex = 11
-        Me.CustomerNameInput.Value = ""
+        Me.txtKOKYAKU_NM.AllowSpace = False
+        Me.txtKOKYAKU_NM.BackColor = System.Drawing.Color.White
+        Me.txtKOKYAKU_NM.BgColor = System.Drawing.Color.White
+        Me.txtKOKYAKU_NM.CanCustomilze = True
+        Me.txtKOKYAKU_NM.FocusColor = System.Drawing.Color.LightBlue
+        Me.txtKOKYAKU_NM.Format = Nothing
+        Me.txtKOKYAKU_NM.Group = CType(1, Short)
+        Me.txtKOKYAKU_NM.GuideText = Nothing
+        Me.txtKOKYAKU_NM.HighLightText = True
+        Me.txtKOKYAKU_NM.IsRequired = False
+        Me.txtKOKYAKU_NM.LinkLabelControl = Nothing
+        Me.txtKOKYAKU_NM.Location = New System.Drawing.Point(87, 93)
+        Me.txtKOKYAKU_NM.Name = "txtKOKYAKU_NM"
+        Me.txtKOKYAKU_NM.Size = New System.Drawing.Size(194, 19)
+        Me.txtKOKYAKU_NM.TabIndex = 11
+        Me.txtKOKYAKU_NM.Value = ""
         '
         'txtYMD_TO
         '
@@ -447,23 +447,23 @@ Partial Class DeliveryLabelForm
         Me.cmbHIDUKE_KBN.TabIndex = 1
         Me.cmbHIDUKE_KBN.Value = ""
         '
-        'CustomerNameButton
+        'btnKOKYAKU_NM
         '
-        Me.CustomerNameButton.Assembly = ""
-        Me.CustomerNameButton.CanCustomilze = True
-        Me.CustomerNameButton.Group = CType(0, Short)
-        Me.CustomerNameButton.GuideText = Nothing
-        Me.CustomerNameButton.Location = New System.Drawing.Point(285, 91)
-        Me.CustomerNameButton.Method = ""
-        Me.CustomerNameButton.Name = "btnKOKYAKU_NM"
-        Me.CustomerNameButton.Parameter = ""
-        Me.CustomerNameButton.Size = New System.Drawing.Size(23, 23)
-        Me.CustomerNameButton.TabIndex = 112
-        Me.CustomerNameButton.TabStop = False
-        Me.CustomerNameButton.Text = "▼"
-        Me.CustomerNameButton.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.CustomerNameButton.UseVisualStyleBackColor = True
-        Me.CustomerNameButton.Value = Nothing
+        Me.btnKOKYAKU_NM.Assembly = ""
+        Me.btnKOKYAKU_NM.CanCustomilze = True
+        Me.btnKOKYAKU_NM.Group = CType(0, Short)
+        Me.btnKOKYAKU_NM.GuideText = Nothing
+        Me.btnKOKYAKU_NM.Location = New System.Drawing.Point(285, 91)
+        Me.btnKOKYAKU_NM.Method = ""
+        Me.btnKOKYAKU_NM.Name = "btnKOKYAKU_NM"
+        Me.btnKOKYAKU_NM.Parameter = ""
+        Me.btnKOKYAKU_NM.Size = New System.Drawing.Size(23, 23)
+        Me.btnKOKYAKU_NM.TabIndex = 112
+        Me.btnKOKYAKU_NM.TabStop = False
+        Me.btnKOKYAKU_NM.Text = "▼"
+        Me.btnKOKYAKU_NM.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.btnKOKYAKU_NM.UseVisualStyleBackColor = True
+        Me.btnKOKYAKU_NM.Value = Nothing
         '
         'LabelEx7
         '
@@ -752,7 +752,7 @@ Partial Class DeliveryLabelForm
         Me.pnlDetail.Controls.Add(Me.GroupBox7)
         Me.pnlDetail.Controls.Add(Me.GroupBox6)
         Me.pnlDetail.Controls.Add(Me.GroupBox5)
-        Me.pnlDetail.Controls.Add(Me.CustomerZipInput)
+        Me.pnlDetail.Controls.Add(Me.txtKOKYAKU_ZIP)
         Me.pnlDetail.Controls.Add(Me.lblEnabledaibikisokin_sagyo_ymd)
         Me.pnlDetail.Controls.Add(Me.lblEnablehaikan_sagyo_ymd)
         Me.pnlDetail.Controls.Add(Me.lblEnablekhikiukemake_ymd)
@@ -937,23 +937,23 @@ Partial Class DeliveryLabelForm
         Me.rdoEnablkhikiuke_sagyo_ymd_0.UseVisualStyleBackColor = True
         Me.rdoEnablkhikiuke_sagyo_ymd_0.Value = True
         '
-        'CustomerZipInput
+        'txtKOKYAKU_ZIP
         '
-        Me.CustomerZipInput.BackColor = System.Drawing.Color.White
-        Me.CustomerZipInput.BgColor = System.Drawing.Color.White
-        Me.CustomerZipInput.CanCustomilze = True
-        Me.CustomerZipInput.FocusColor = System.Drawing.Color.LightBlue
-        Me.CustomerZipInput.Group = CType(1, Short)
-        Me.CustomerZipInput.GuideText = Nothing
-        Me.CustomerZipInput.HighLightText = True
-        Me.CustomerZipInput.IsRequired = False
-        Me.CustomerZipInput.Location = New System.Drawing.Point(81, 26)
-        Me.CustomerZipInput.Mask = "000-0000"
-        Me.CustomerZipInput.Name = "txtKOKYAKU_ZIP"
-        Me.CustomerZipInput.Size = New System.Drawing.Size(70, 19)
-        Me.CustomerZipInput.TabIndex = 14
-        Me.CustomerZipInput.TextMaskFormat = System.Windows.Forms.MaskFormat.IncludePromptAndLiterals
-        Me.CustomerZipInput.Value = "___-____"
+        Me.txtKOKYAKU_ZIP.BackColor = System.Drawing.Color.White
+        Me.txtKOKYAKU_ZIP.BgColor = System.Drawing.Color.White
+        Me.txtKOKYAKU_ZIP.CanCustomilze = True
+        Me.txtKOKYAKU_ZIP.FocusColor = System.Drawing.Color.LightBlue
+        Me.txtKOKYAKU_ZIP.Group = CType(1, Short)
+        Me.txtKOKYAKU_ZIP.GuideText = Nothing
+        Me.txtKOKYAKU_ZIP.HighLightText = True
+        Me.txtKOKYAKU_ZIP.IsRequired = False
+        Me.txtKOKYAKU_ZIP.Location = New System.Drawing.Point(81, 26)
+        Me.txtKOKYAKU_ZIP.Mask = "000-0000"
+        Me.txtKOKYAKU_ZIP.Name = "txtKOKYAKU_ZIP"
+        Me.txtKOKYAKU_ZIP.Size = New System.Drawing.Size(70, 19)
+        Me.txtKOKYAKU_ZIP.TabIndex = 14
+        Me.txtKOKYAKU_ZIP.TextMaskFormat = System.Windows.Forms.MaskFormat.IncludePromptAndLiterals
+        Me.txtKOKYAKU_ZIP.Value = "___-____"
         '
         'lblEnabledaibikisokin_sagyo_ymd
         '
@@ -2221,11 +2221,11 @@ Partial Class DeliveryLabelForm
         CType(Me.btnYMD_TO, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.btnSHOHIN_NM, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.LabelEx8, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.CustomerNameLabel, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.lblKOKYAKU_NM, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.txtYMD_FR, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.CustomerNameInput, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtKOKYAKU_NM, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.txtYMD_TO, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.CustomerNameButton, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.btnKOKYAKU_NM, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.LabelEx7, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.lblLOGIN_USER_ID, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.lblSHOHIN_NM, System.ComponentModel.ISupportInitialize).EndInit()

@@ -116,11 +116,11 @@ Partial Public Class DeliveryLabelForm
         m_Controls.Add(txtTSUISEKI_NO)              '.追跡番号
         m_Controls.Add(txtTel)                      '.電話番号
         m_Controls.Add(txtOKYAKUSAMA_KANRI_NO)      '.お客様管理番号
-        m_Controls.Add(CustomerNameInput)           '.お客様名
+        m_Controls.Add(txtKOKYAKU_NM)           '.お客様名
         m_Controls.Add(txtSHOHIN_NM)                '.品名
         m_Controls.Add(chkGomi)                     '.ごみ箱
         m_Controls.Add(txtKOKYAKU_ADR)              '.顧客住所
-        m_Controls.Add(CustomerZipInput)            '.顧客郵便番号
+        m_Controls.Add(txtKOKYAKU_ZIP)            '.顧客郵便番号
         m_Controls.Add(txtMAIL_ADR)                 '.メールアドレス
         m_Controls.Add(txtJYUCHU_NO)                '.受注番号
         m_Controls.Add(rdoEnablkhikiuke_sagyo_ymd_0)   '.適用切り替え

@@ -212,15 +212,15 @@ Partial Public Class DeliveryLabelForm
         dr("shohin_nm") = txtSHOHIN_NM.Text
         If chkSyukasakiKbn.Checked Or allchk Then
             dr("syuka_kokyaku_tel") = txtTel.Text
-            dr("syuka_kokyaku_nm") = CustomerNameInput.Text
+            dr("syuka_kokyaku_nm") = txtKOKYAKU_NM.Text
         End If
         If chklIraiKbn.Checked Or allchk Then
             dr("goirai_kokyaku_tel") = txtTel.Text
-            dr("goirai_kokyaku_nm") = CustomerNameInput.Text
+            dr("goirai_kokyaku_nm") = txtKOKYAKU_NM.Text
         End If
         If chkTodokeKbn.Checked Or allchk Then
             dr("todoke_kokyaku_tel") = txtTel.Text
-            dr("todoke_kokyaku_nm") = CustomerNameInput.Text
+            dr("todoke_kokyaku_nm") = txtKOKYAKU_NM.Text
         End If
         ' GetControlValue turns the checkbox into "1" or "0", and Search reads this value back to
         ' pick the row coloring.
@@ -228,12 +228,12 @@ Partial Public Class DeliveryLabelForm
         If chkSyukasakiKbn.Checked Or allchk Then
             dr("syuka_kokyaku_adr") = txtKOKYAKU_ADR.Text
             ' Hyphens are removed, so "123-4567" is sent as "1234567".
-            dr("syuka_kokyaku_zip") = CustomerZipInput.Text.Replace("-", String.Empty) '記号除外
+            dr("syuka_kokyaku_zip") = txtKOKYAKU_ZIP.Text.Replace("-", String.Empty) '記号除外
         End If
 
         If chklIraiKbn.Checked Or allchk Then
             dr("goirai_kokyaku_adr") = txtKOKYAKU_ADR.Text
-            dr("goirai_kokyaku_zip") = CustomerZipInput.Text.Replace("-", String.Empty) '記号除外
+            dr("goirai_kokyaku_zip") = txtKOKYAKU_ZIP.Text.Replace("-", String.Empty) '記号除外
             ' The mail address filter exists only for the requester and the recipient. The sender
             ' has no mail column.
             dr("goirai_mail_adr") = txtMAIL_ADR.Text
@@ -241,7 +241,7 @@ Partial Public Class DeliveryLabelForm
 
         If chkTodokeKbn.Checked Or allchk Then
             dr("todoke_kokyaku_adr") = txtKOKYAKU_ADR.Text
-            dr("todoke_kokyaku_zip") = CustomerZipInput.Text.Replace("-", String.Empty) '記号除外
+            dr("todoke_kokyaku_zip") = txtKOKYAKU_ZIP.Text.Replace("-", String.Empty) '記号除外
             dr("todoke_mail_adr") = txtMAIL_ADR.Text
         End If
         dr("jyuchu_no") = txtJYUCHU_NO.Text

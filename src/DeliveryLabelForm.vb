@@ -47,9 +47,9 @@ Partial Public Class DeliveryLabelForm
     Friend WithEvents btnTODOKE_GROUP_CD As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.FunctionButton
     Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
     Friend WithEvents lblSAKI_COM_MEMBER_ID As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.LabelEx
-    Friend WithEvents CustomerNameLabel As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.LabelEx
-    Friend WithEvents CustomerNameInput As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.EditText
-    Friend WithEvents CustomerNameButton As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.FunctionButton
+    Friend WithEvents lblKOKYAKU_NM As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.LabelEx
+    Friend WithEvents txtKOKYAKU_NM As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.EditText
+    Friend WithEvents btnKOKYAKU_NM As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.FunctionButton
     Friend WithEvents txtYMD_TO As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.EditDate
     Friend WithEvents cmbLOGIN_USER_ID As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.DropDown
     Friend WithEvents cmbMoto_commember_id As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.DropDown
@@ -57,7 +57,7 @@ Partial Public Class DeliveryLabelForm
     Friend WithEvents lblEnabledaibikisokin_sagyo_ymd As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.LabelEx
     Friend WithEvents lblEnablehaikan_sagyo_ymd As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.LabelEx
     Friend WithEvents lblEnablekhikiukemake_ymd As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.LabelEx
-    Friend WithEvents CustomerZipInput As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.MaskedEditText
+    Friend WithEvents txtKOKYAKU_ZIP As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.MaskedEditText
     Friend WithEvents btnYMD_FR As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.FunctionButton
     Friend WithEvents btnYMD_TO As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.FunctionButton
     Friend WithEvents lblRowCnt As jp.pelrora.LabelPrintClient.Z01I01V01.Controls.LabelEx
