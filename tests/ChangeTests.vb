@@ -3,16 +3,16 @@ Imports jp.pelrora.LabelPrintClient.Z01I01V01.Controls
 Imports Xunit
 
 ''' <summary>
-''' 出荷を変える処理：ゴミ箱へ（Job 13）、元に戻す・更新（Job 14）、ロック、センタ連携
+''' 出荷を変える処理：ゴミ箱へ、元に戻す・更新、ロック、センタ連携
 ''' </summary>
 Public Class ChangeTests
     Inherits UiTest
 
     Private Const DONE As String = "発送履歴データ一覧の更新が完了しました。"
 
-#Region "Job 13 ゴミ箱へ"
+#Region "ゴミ箱へ"
     <Fact>
-    Public Sub Job13_MovesTickedRowsToTheTrashAndSearchesAgain()
+    Public Sub Delete_MovesTickedRowsToTheTrashAndSearchesAgain()
         AddShipment("K0001", "T0001")
         AddShipment("K0002", "T0002")
         Dim frm As DeliveryLabelForm = OpenList()
@@ -27,7 +27,7 @@ Public Class ChangeTests
     End Sub
 
     <Fact>
-    Public Sub Job13_DeletesTickedRowsForGoodFromTheTrash()
+    Public Sub Delete_RemovesTickedRowsForGoodFromTheTrash()
         AddShipment("K0001", "T0001")
         SetColumn("T070DpcPlnTrxHer_3", "del_kbn", "K0001", "1")
         Dim frm As DeliveryLabelForm = OpenList()
@@ -41,7 +41,7 @@ Public Class ChangeTests
     End Sub
 
     <Fact>
-    Public Sub Job13_RenumbersTheParcelsLeftInTheBundle()
+    Public Sub Delete_RenumbersTheParcelsLeftInTheBundle()
         For Each kanriNo As String In {"K0001", "K0002", "K0003"}
             AddShipment(kanriNo, "T" & kanriNo)
             Exec("UPDATE T070DpcPlnTrxHer_2 SET yuso_kosu_syuyaku_no = 'Y1', yuso_kosu = 3 WHERE kanri_no = :p0", kanriNo)
@@ -54,7 +54,7 @@ Public Class ChangeTests
     End Sub
 
     <Fact>
-    Public Sub Job13_RefusesPrintedParcelsWithoutReservationABusyRunAndALockedRange()
+    Public Sub Delete_RefusesPrintedParcelsWithoutReservationABusyRunAndALockedRange()
         AddShipment("K0001", "T0001")
         Exec("UPDATE T070DpcPlnTrxHer_3 SET tsuiseki_no_ymd = CURRENT_TIMESTAMP WHERE kanri_no = :p0", "K0001")
         Exec("UPDATE T070MemberDic SET env_kbn = '0'")
@@ -83,7 +83,7 @@ Public Class ChangeTests
     <Theory>
     <InlineData("0", "1")>
     <InlineData("1", "0")>
-    Public Sub Job13_Mode1SendsTheCancellationToTheCenterOnlyInProduction(ByVal argEnvKbn As String, ByVal argCenterDelKbn As String)
+    Public Sub Delete_Mode1SendsTheCancellationToTheCenterOnlyInProduction(ByVal argEnvKbn As String, ByVal argCenterDelKbn As String)
         AddSentShipment("K0001")
         Exec("UPDATE T070MemberDic SET env_kbn = :p0", argEnvKbn)
         Dim frm As DeliveryLabelForm = OpenList("1")
@@ -98,9 +98,9 @@ Public Class ChangeTests
     End Sub
 #End Region
 
-#Region "Job 14 元に戻す・更新"
+#Region "元に戻す・更新"
     <Fact>
-    Public Sub Job14_RestoresTickedRowsFromTheTrash()
+    Public Sub Modify_RestoresTickedRowsFromTheTrash()
         AddShipment("K0001", "T0001")
         AddShipment("K0002", "T0002")
         SetColumn("T070DpcPlnTrxHer_3", "del_kbn", "K0001", "1")
@@ -118,7 +118,7 @@ Public Class ChangeTests
     End Sub
 
     <Fact>
-    Public Sub Job14_UpdateInMode0SearchesAgain()
+    Public Sub Modify_UpdateInMode0SearchesAgain()
         Dim frm As DeliveryLabelForm = OpenList()
         AddShipment("K0001", "T0001")
         Press(frm, "更新")
@@ -127,7 +127,7 @@ Public Class ChangeTests
     End Sub
 
     <Fact>
-    Public Sub Job14_Mode1ResetsTickedRowsForReissueThroughTheCenter()
+    Public Sub Modify_Mode1ResetsTickedRowsForReissueThroughTheCenter()
         AddSentShipment("K0001")
         Exec("UPDATE T070DpcPlnTrxHer_3 SET tsuiseki_no_ymd = CURRENT_TIMESTAMP")
         Exec("UPDATE T070MemberDic SET env_kbn = '0'")
@@ -147,7 +147,7 @@ Public Class ChangeTests
     End Sub
 
     <Fact>
-    Public Sub Job14_Mode1RefusesRowsTheDestinationHasPrinted()
+    Public Sub Modify_Mode1RefusesRowsTheDestinationHasPrinted()
         AddSentShipment("K0001")
         Exec("UPDATE center_renkei SET okuriprint_ymd = now(), tsuiseki_no = 'T0009', saki_send_ymd = now()")
         Exec("UPDATE T070MemberDic SET env_kbn = '0'")
@@ -168,7 +168,7 @@ Public Class ChangeTests
     <Theory>
     <InlineData("T070DpcPlnTrxHer_3", "tsuiseki_no_ymd IS NOT NULL", "発送履歴データ更新エラーが発生しました。", "1")>
     <InlineData("center_renkei", "del_kbn = '0'", "センタ連携でエラーが発生しました。", "0")>
-    Public Sub Job14_Mode1ReportsAFailureAndEndsItsTransaction(ByVal argTable As String, ByVal argCheck As String, ByVal argMessage As String, ByVal argDelKbn As String)
+    Public Sub Modify_Mode1ReportsAFailureAndEndsItsTransaction(ByVal argTable As String, ByVal argCheck As String, ByVal argMessage As String, ByVal argDelKbn As String)
         AddSentShipment("K0001")
         Exec("UPDATE T070DpcPlnTrxHer_3 SET tsuiseki_no_ymd = CURRENT_TIMESTAMP")
         Exec("UPDATE T070MemberDic SET env_kbn = '0'")

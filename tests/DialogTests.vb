@@ -71,7 +71,7 @@ Public Class DialogTests
 
 #Region "複写"
     <Fact>
-    Public Sub Job19_CopyMakesPlannedShipmentsOnTheCalendarDate()
+    Public Sub Copy_MakesPlannedShipmentsOnTheCalendarDate()
         AddShipment("K0001", "T0001")
         Dim frm As DeliveryLabelForm = OpenAndTick(1)
         Dim shownDate As String = Nothing
@@ -149,7 +149,7 @@ Public Class DialogTests
 
 #Region "代引まとめ精算"
     <Fact>
-    Public Sub Job20_ImportUpdatesSettlementOfTheListedShipments()
+    Public Sub MatomeImport_UpdatesSettlementOfTheListedShipments()
         AddShipment("K0001", "T0001")
         AddShipment("K0002", "T0002")
         Dim frm As DeliveryLabelForm = OpenAsUser145()
@@ -192,7 +192,7 @@ Public Class DialogTests
 
 #Region "お届け先情報登録"
     <Fact>
-    Public Sub Job18_RegistersRecipientsOfTickedRows()
+    Public Sub Otodoke_RegistersRecipientsOfTickedRows()
         AddShipment("K0001", "T0001", "山田　太郎")
         AddShipment("K0002", "T0002", "佐藤　花子")
         AddShipment("K0003", "T0003", "鈴木　一郎")

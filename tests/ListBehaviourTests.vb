@@ -9,9 +9,9 @@ Imports Xunit
 Public Class ListBehaviourTests
     Inherits UiTest
 
-#Region "セル編集（Job 9）"
+#Region "セル編集"
     <Fact>
-    Public Sub Job9_RefusedEditIsNotKeptAndAcceptedEditMarksTheRow()
+    Public Sub CellEdit_RefusedEditIsNotKeptAndAcceptedEditMarksTheRow()
         AddShipment("K0001", "T0001")
         Dim frm As DeliveryLabelForm = OpenList()
         Dim grid As FlexGridEx = Ctl(Of FlexGridEx)(frm, "frgGrid")
@@ -28,7 +28,7 @@ Public Class ListBehaviourTests
     End Sub
 
     <Fact>
-    Public Sub Job9_CharacterClassBeforeByteLength()
+    Public Sub CellEdit_CharacterClassBeforeByteLength()
         AddShipment("K0001", "T0001")
         Dim frm As DeliveryLabelForm = OpenList()
         Dim grid As FlexGridEx = Ctl(Of FlexGridEx)(frm, "frgGrid")
@@ -41,7 +41,7 @@ Public Class ListBehaviourTests
     End Sub
 
     <Fact>
-    Public Sub Job9_RecipientNameIsRequiredAcrossBothCells()
+    Public Sub CellEdit_RecipientNameIsRequiredAcrossBothCells()
         AddShipment("K0001", "T0001", String.Empty)
         Dim frm As DeliveryLabelForm = OpenList()
         Dim grid As FlexGridEx = Ctl(Of FlexGridEx)(frm, "frgGrid")
@@ -57,7 +57,7 @@ Public Class ListBehaviourTests
     End Sub
 
     <Fact>
-    Public Sub Job9_RecipientCodeReportsItsOwnMessage()
+    Public Sub CellEdit_RecipientCodeReportsItsOwnMessage()
         AddShipment("K0001", "T0001")
         Dim frm As DeliveryLabelForm = OpenList()
         Dim grid As FlexGridEx = Ctl(Of FlexGridEx)(frm, "frgGrid")
@@ -70,9 +70,9 @@ Public Class ListBehaviourTests
     End Sub
 #End Region
 
-#Region "項目チェック（Job 3・Job 5）"
+#Region "項目チェック"
     <Fact>
-    Public Sub Job3_LeavingTheLastFieldSearches()
+    Public Sub FieldCheck_LeavingTheLastFieldSearches()
         AddShipment("K0001", "T0001")
         Dim frm As DeliveryLabelForm = OpenList()
         Dim count As Label = Ctl(Of Label)(frm, "lblRowCnt")
@@ -91,7 +91,7 @@ Public Class ListBehaviourTests
     End Sub
 
     <Fact>
-    Public Sub Job5_RecipientGroupCodeIsLookedUp()
+    Public Sub FieldCheck_RecipientGroupCodeIsLookedUp()
         Exec("DELETE FROM T070GrpDlivryPlcMst")
         Exec("INSERT INTO T070GrpDlivryPlcMst VALUES ('001', '001', 'G01', :p0)", "得意先グループ")
         Try
@@ -116,9 +116,9 @@ Public Class ListBehaviourTests
     End Sub
 #End Region
 
-#Region "ゴミ箱表示（Job 6）"
+#Region "ゴミ箱表示"
     <Fact>
-    Public Sub Job6_TrashViewListsDeletedRowsReadOnly()
+    Public Sub TrashView_ListsDeletedRowsReadOnly()
         AddShipment("K0001", "T0001")
         AddShipment("K0002", "T0002")
         SetColumn("T070DpcPlnTrxHer_3", "del_kbn", "K0002", "1")
@@ -139,7 +139,7 @@ Public Class ListBehaviourTests
     End Sub
 
     <Fact>
-    Public Sub Job6_ClearLeavesTheTrashViewAtTheNextSearch()
+    Public Sub TrashView_ClearLeavesTheTrashViewAtTheNextSearch()
         Dim frm As DeliveryLabelForm = OpenList()
         Invoke(Ctl(Of CheckBoxEx)(frm, "chkGomi"), "OnClick", EventArgs.Empty)
         Ctl(Of Button)(frm, "btnSearch").PerformClick()
@@ -160,7 +160,7 @@ Public Class ListBehaviourTests
     End Sub
 #End Region
 
-#Region "行の色（Job 2・Job 12）"
+#Region "行の色"
     <Fact>
     Public Sub RowColours_ImportWarningAndErrorAndDefaultsWritten()
         Dim file As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Configuration", "Settings.XML")
@@ -192,9 +192,9 @@ Public Class ListBehaviourTests
     End Sub
 #End Region
 
-#Region "Ctrl+C（Job 10）"
+#Region "Ctrl+C"
     <Fact>
-    Public Sub Job10_CtrlCCopiesTheCurrentCell()
+    Public Sub Clipboard_CtrlCCopiesTheCurrentCell()
         AddShipment("K0001", "T0001")
         Dim frm As DeliveryLabelForm = OpenList()
         Dim grid As FlexGridEx = Ctl(Of FlexGridEx)(frm, "frgGrid")
@@ -205,9 +205,9 @@ Public Class ListBehaviourTests
     End Sub
 #End Region
 
-#Region "表示項目変更（Job 26）"
+#Region "表示項目変更"
     <Fact>
-    Public Sub Job26_ChosenColumnsAreKeptPerMode()
+    Public Sub ColumnChange_ChosenColumnsAreKeptPerMode()
         Dim frm As DeliveryLabelForm = OpenList("0")
         Dim offered As New List(Of String)
         OnDialog = Sub(dlg)
@@ -228,9 +228,9 @@ Public Class ListBehaviourTests
     End Sub
 #End Region
 
-#Region "詳細パネルの開閉（Job 7）"
+#Region "詳細パネルの開閉"
     <Fact>
-    Public Sub Job7_DetailPanelStateIsKeptPerMode()
+    Public Sub DetailPanel_StateIsKeptPerMode()
         Dim frm As DeliveryLabelForm = OpenList("0")
         Dim detail As CollapseGroupBox = Ctl(Of CollapseGroupBox)(frm, "grpDetail")
         Assert.True(detail.collapseBox.IsPlus)

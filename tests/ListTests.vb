@@ -8,7 +8,7 @@ Public Class ListTests
     Inherits UiTest
 
     <Fact>
-    Public Sub Job1_OpensInMode0WithDropDownsAndFirstSearch()
+    Public Sub Open_InMode0WithDropDownsAndFirstSearch()
         AddShipment("K0001", "T0001")
         Dim frm As DeliveryLabelForm = OpenList()
         Assert.Equal(DeliveryLabelForm.FORM_NM_0, frm.Text)
@@ -23,7 +23,7 @@ Public Class ListTests
     End Sub
 
     <Fact>
-    Public Sub Job1_TimeSlotColumnNamesCodesNoLongerInUseOfBothLists()
+    Public Sub Open_TimeSlotColumnNamesCodesNoLongerInUseOfBothLists()
         Exec("INSERT INTO T070CodMst VALUES ('配達時間帯区分（郵便）', '04', '夜間（旧）', '夜間（旧）', 4, '1')")
         Try
             Dim frm As DeliveryLabelForm = OpenList()
@@ -34,7 +34,7 @@ Public Class ListTests
     End Sub
 
     <Fact>
-    Public Sub Job1_DestinationUserGetsTheOriginListAndButtons()
+    Public Sub Open_DestinationUserGetsTheOriginListAndButtons()
         Exec("INSERT INTO T070MemberHndlngPlcLnkageDic (com_member_id, com_pc_id, login_user_id, syu_com_member_id, syu_com_pc_id," &
              " syu_login_user_id, apl_stt_ymd, apl_tmt_ymd) VALUES ('001', '001', '144', '002', '001', '200', 20000101, 29991231)")
         Try
@@ -49,7 +49,7 @@ Public Class ListTests
     <Theory>
     <InlineData("1", DeliveryLabelForm.FORM_NM_1, "MediumPurple", True)>
     <InlineData("2", DeliveryLabelForm.FORM_NM_2, "LightSkyBlue", False)>
-    Public Sub Job1_StartModesSetTitleColourAndFareButton(ByVal argMode As String, ByVal argTitle As String, ByVal argColor As String, ByVal argFare As Boolean)
+    Public Sub Open_StartModesSetTitleColourAndFareButton(ByVal argMode As String, ByVal argTitle As String, ByVal argColor As String, ByVal argFare As Boolean)
         Dim frm As DeliveryLabelForm = OpenList(argMode)
         Assert.Equal(argTitle, frm.Text)
         Assert.Equal(Color.FromName(argColor).ToArgb(), Ctl(Of Label)(frm, "lblTitle").BackColor.ToArgb())
@@ -57,7 +57,7 @@ Public Class ListTests
     End Sub
 
     <Fact>
-    Public Sub Job2_SearchFiltersAndReportsNoMatch()
+    Public Sub Search_FiltersAndReportsNoMatch()
         AddShipment("K0001", "T0001")
         AddShipment("K0002", "T0002")
         Dim frm As DeliveryLabelForm = OpenList()
@@ -78,7 +78,7 @@ Public Class ListTests
     End Sub
 
     <Fact>
-    Public Sub Job4_ClearResetsTheFilterGroup()
+    Public Sub Clear_ResetsTheFilterGroup()
         Dim frm As DeliveryLabelForm = OpenList()
         Ctl(Of EditText)(frm, "txtTSUISEKI_NO").Text = "T0002"
         Ctl(Of DropDown)(frm, "cmbHIDUKE_KBN").Text = "出荷期限日"
@@ -94,7 +94,7 @@ Public Class ListTests
     End Sub
 
     <Fact>
-    Public Sub Job8_TickingRowsCountsAndEnablesButtons()
+    Public Sub Tick_CountsRowsAndEnablesButtons()
         AddShipment("K0001", "T0001")
         AddShipment("K0002", "T0002")
         Dim frm As DeliveryLabelForm = OpenList()
@@ -123,7 +123,7 @@ Public Class ListTests
     End Sub
 
     <Fact>
-    Public Sub Job2_TextFiltersKeepQuotesAsText()
+    Public Sub Search_TextFiltersKeepQuotesAsText()
         AddShipment("K0001", "T0001", "O'Brien")
         AddShipment("K0002", "T0002")
         Dim frm As DeliveryLabelForm = OpenList()

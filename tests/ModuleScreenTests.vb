@@ -53,7 +53,7 @@ Public Class ModuleScreenTests
 #End Region
 
     <Fact>
-    Public Sub Job16_PrintsReportOfTickedShipments()
+    Public Sub Print_ReportOfTickedShipments()
         AddShipment("K0001", "T0001")
         AddShipment("K0002", "T0002")
         AddShipment("K0003", "T0003")
@@ -68,7 +68,7 @@ Public Class ModuleScreenTests
     End Sub
 
     <Fact>
-    Public Sub Job16_EveryValuePrintsWholeAndTheListShowsTheWholeNumber()
+    Public Sub Print_EveryValuePrintsWholeAndTheListShowsTheWholeNumber()
         Const KANRI_NO As String = "K0000000000000000000001"
         For Each kanriNo As String In {KANRI_NO, "K0000000000000000000002"}
             AddShipment(kanriNo, "112233445566")
@@ -100,7 +100,7 @@ Public Class ModuleScreenTests
     End Function
 
     <Fact>
-    Public Sub Job17_RePrintPrintsOneLabelPerTickedRowAndSearchesAgain()
+    Public Sub RePrint_PrintsOneLabelPerTickedRowAndSearchesAgain()
         AddShipment("K0001", "")
         AddShipment("K0002", "")
         AddShipment("K0003", "")
@@ -122,7 +122,7 @@ Public Class ModuleScreenTests
     <InlineData("T070DpcPlnTrxHer_1", "print_no", "YUPACK02", "送り状種別の異なるデータが選択されています。同じ送り状種別のデータを選択してください。")>
     <InlineData("T070DpcPlnTrxHer_1", "tsuiseki_no", "T0002", "追跡番号が取得済みのデータが選択されているため、再印刷できません。")>
     <InlineData("T070DpcPlnTrxHer_2", "yubin_sbt", "5", "ゆうメールのデータは再印刷できません。")>
-    Public Sub Job17_RePrintRefusesRowsItCannotPrint(ByVal argTable As String, ByVal argColumn As String, ByVal argValue As String, ByVal argMessage As String)
+    Public Sub RePrint_RefusesRowsItCannotPrint(ByVal argTable As String, ByVal argColumn As String, ByVal argValue As String, ByVal argMessage As String)
         AddShipment("K0001", "")
         AddShipment("K0002", "")
         SetColumn(argTable, argColumn, "K0002", argValue)
@@ -132,7 +132,7 @@ Public Class ModuleScreenTests
     End Sub
 
     <Fact>
-    Public Sub Job23_SyuyakuSyoriPrintsTickedRowsWithTheirPartnersOnce()
+    Public Sub SyuyakuSyori_PrintsTickedRowsWithTheirPartnersOnce()
         For Each kanriNo As String In {"K0001", "K0002", "K0003", "K0004"}
             AddShipment(kanriNo, "")
         Next
@@ -151,7 +151,7 @@ Public Class ModuleScreenTests
     End Sub
 
     <Fact>
-    Public Sub Job24_NewYuPackSavesAPlannedShipmentOfTheModesInputKind()
+    Public Sub NewYuPack_SavesAPlannedShipmentOfTheModesInputKind()
         Dim misplaced As New List(Of String)
         OnDialogLater(Sub(dlg)
                        ' 見出しは入力欄と同じ行に立つ
@@ -172,14 +172,14 @@ Public Class ModuleScreenTests
     End Sub
 
     <Fact>
-    Public Sub Job24_NewYuPackInMode2NeedsBranchLinkage()
+    Public Sub NewYuPack_InMode2NeedsBranchLinkage()
         Press(OpenList("2"), "ゆうパック@1新規")
         Assert.Equal({"連携する支店・営業所が登録されていません。"}, Messages)
         Assert.Empty(Dialogs)
     End Sub
 
     <Fact>
-    Public Sub Job25_NewYubinSavesAPlannedShipmentOfTheSettingsInputKind()
+    Public Sub NewYubin_SavesAPlannedShipmentOfTheSettingsInputKind()
         OnDialogLater(Sub(dlg)
                        Ctl(Of EditText)(dlg, "todoke_kokyaku1_nm").Text = "鈴木　花子"
                        Click(dlg, "btnSave")
@@ -189,7 +189,7 @@ Public Class ModuleScreenTests
     End Sub
 
     <Fact>
-    Public Sub Job21_FileInputImportsTheExportLayoutAsNewPlannedShipments()
+    Public Sub FileInput_ImportsTheExportLayoutAsNewPlannedShipments()
         File.WriteAllText(m_CsvPath, String.Join(",", Z01T01V02.Frm420107Z01T01V02_F01.FILE_COLUMNS) & vbCrLf &
                           "K9,T9,20261224,100-0001,東京都千代田区,,,""高橋,次郎"",03-0000-0000,山田商会,YUPACK01,0" & vbCrLf,
                           Encoding.GetEncoding("shift_jis"))
@@ -208,7 +208,7 @@ Public Class ModuleScreenTests
     <Theory>
     <InlineData(False)>
     <InlineData(True)>
-    Public Sub Job21_FileInputRefusesAnotherLayoutAndAnUnreadableLine(ByVal argUnreadable As Boolean)
+    Public Sub FileInput_RefusesAnotherLayoutAndAnUnreadableLine(ByVal argUnreadable As Boolean)
         File.WriteAllText(m_CsvPath, If(argUnreadable,
                                         String.Join(",", Z01T01V02.Frm420107Z01T01V02_F01.FILE_COLUMNS) & vbCrLf &
                                         "K9,T9,20261224,100-0001,東京都千代田区,,,高橋,03-0000-0000,山田商会,YUPACK01,0" & vbCrLf & "K8,""T8,x" & vbCrLf,
@@ -224,7 +224,7 @@ Public Class ModuleScreenTests
     End Sub
 
     <Fact>
-    Public Sub Job22_FileOutputWritesTheTickedShipments()
+    Public Sub FileOutput_WritesTheTickedShipments()
         AddShipment("K0001", "T0001")
         AddShipment("K0002", "T0002", "高橋　次郎")
         OnDialogLater(Sub(dlg)
@@ -245,7 +245,7 @@ Public Class ModuleScreenTests
     <InlineData("商品一覧", "420107M02P01V01")>
     <InlineData("摘要一覧", "420107M04P01V01")>
     <InlineData("お届け先グループ一覧", "420107M12P01V01")>
-    Public Sub Jobs27To31_MenuJumpClosesWithScreenAndMode(ByVal argCaption As String, ByVal argScreenId As String)
+    Public Sub MenuJump_ClosesWithScreenAndMode(ByVal argCaption As String, ByVal argScreenId As String)
         Dim frm As DeliveryLabelForm = OpenList("1")
         Press(frm, argCaption)
         Assert.Equal(argScreenId & ",1", frm.retResult)

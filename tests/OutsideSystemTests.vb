@@ -74,7 +74,7 @@ Public Class OutsideSystemTests
 
 #Region "メーラー連携"
     <Fact>
-    Public Sub Job32_WritesOneMailPerTickedShipmentFromTheTemplate()
+    Public Sub Mailer_WritesOneMailPerTickedShipmentFromTheTemplate()
         AddShipment("K0001", "T0001", "山田　太郎")
         AddShipment("K0002", "T0002", "佐藤　花子")
         SetColumn("T070DpcPlnTrxHer_1", "todoke_mail1_adr", "K0001", "taro@example.jp")
@@ -124,7 +124,7 @@ Public Class OutsideSystemTests
 
 #Region "追跡リンク"
     <Fact>
-    Public Sub Job11_DoubleClickOpensTheTrackingPageAndStoresTheLatestStatus()
+    Public Sub Tracking_DoubleClickOpensTheTrackingPageAndStoresTheLatestStatus()
         Dim stubs As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "stubs"))
         Environment.SetEnvironmentVariable("PATH", stubs & ":" & Environment.GetEnvironmentVariable("PATH"))
         AddShipment("K0001", "112233445566")
@@ -149,7 +149,7 @@ Public Class OutsideSystemTests
 
 #Region "配達状況照会・仮引受送信"
     <Fact>
-    Public Sub Job15_InquiryTakesTheStatusFromTheCenterAndSearchesAgain()
+    Public Sub Inquiry_TakesTheStatusFromTheCenterAndSearchesAgain()
         Exec("UPDATE T070MemberDic SET env_kbn = '0'")
         AddShipment("K0001", "T0001")
         Exec("INSERT INTO center_haitatsu (tsuiseki_no, status_cd, handling_ymd) VALUES ('T0001', '5111', '2026-12-15')")
@@ -188,7 +188,7 @@ Public Class OutsideSystemTests
     End Sub
 
     <Fact>
-    Public Sub Job33_SendsTheUnsentPrintedShipmentsToTheCenter()
+    Public Sub KariHikiuke_SendsTheUnsentPrintedShipmentsToTheCenter()
         Exec("UPDATE T070MemberDic SET env_kbn = '0'")
         AddShipment("K0001", "T0001")
         AddShipment("K0002", "T0002")
@@ -207,7 +207,7 @@ Public Class OutsideSystemTests
 
 #Region "運賃一括計算"
     <Fact>
-    Public Sub Job34_ComputesTheFareOfEachTickedShipmentAndSkipsDeliveredOnes()
+    Public Sub Fare_ComputesTheFareOfEachTickedShipmentAndSkipsDeliveredOnes()
         AddShipment("K0001", "T0001")
         AddShipment("K0002", "T0002")
         AddShipment("K0003", "T0003")
@@ -259,7 +259,7 @@ Public Class OutsideSystemTests
 
 #Region "監視"
     <Fact>
-    Public Sub Job36_MonitoringTickReceivesLinkageDataOnceTheIntervalHasPassed()
+    Public Sub Monitoring_TickReceivesLinkageDataOnceTheIntervalHasPassed()
         Exec("UPDATE T070MemberDic SET env_kbn = '0'")
         Exec("INSERT INTO T070MemberHndlngPlcLnkageDic (com_member_id, com_pc_id, login_user_id, syu_com_member_id, syu_com_pc_id," &
              " syu_login_user_id, apl_stt_ymd, apl_tmt_ymd) VALUES ('002', '001', '200', '001', '001', '144', 20000101, 29991231)")
