@@ -1,10 +1,10 @@
--- Stand-in for SQL Server: copy of /work/shared/sqlserver-compat.sql (it belongs to the SQL Server stand-in,
--- PostgreSQL 15). Loaded by stubs/start-db.sh as postgres into database labelprint before db/schema.sql.
+-- Stand-in for SQL Server: objects that let its SQL run unchanged on PostgreSQL 15, which stands in for it.
+-- Loaded by stubs/start-db.sh as postgres into database labelprint before db/schema.sql.
 
 -- =============================================================================================
 -- Compatibility objects so that the MSSQLServer-branch SQL of the shipping-history module runs
--- unchanged on PostgreSQL 15.  Every statement below was executed and exercised against the
--- scratch database "sqlinv" (see sql.md, section 8 "Test evidence").
+-- unchanged on PostgreSQL 15.  Every statement below was executed and exercised against a
+-- scratch database.
 -- Idempotent: safe to run more than once.  Objects go to schema "public"; that schema must be on
 -- the application's search_path (functions/operators are looked up through search_path).
 -- Run as the owner of the schema (the implicit CAST in section 5 needs superuser or type owner).
@@ -86,7 +86,7 @@ END $$;
 --    (first field has 4 digits); nothing to set.
 
 -- 7. NOT needed by the visible source, listed for helper output that might contain them
---    (tested in a rolled-back transaction, see inventory section 3.3):
+--    (tested in a rolled-back transaction):
 -- CREATE OR REPLACE FUNCTION public.len(text) RETURNS integer LANGUAGE sql IMMUTABLE AS $$ SELECT length(rtrim($1)) $$;
 -- CREATE DOMAIN public.datetime AS timestamp(3);      -- makes CAST(x AS DATETIME) work
 --    CONVERT(type, expr, style), TOP n, [bracket] identifiers, CAST(x AS NVARCHAR(n)) and
