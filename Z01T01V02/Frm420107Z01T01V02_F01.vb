@@ -27,7 +27,7 @@ Public Class Frm420107Z01T01V02_F01
 
 #Region "メンバ"
     ''' <summary>処理区分（1:取込 2:出力）</summary>
-    Private m_Kbn1 As String
+    Private m_SyoriKbn As String
     ''' <summary>呼出元プログラムID（出力する作業用テーブルの処理ID）</summary>
     Private m_ProgramId As String
     ''' <summary>ファイル</summary>
@@ -44,18 +44,18 @@ Public Class Frm420107Z01T01V02_F01
     ''' <summary>
     ''' コンストラクタ
     ''' </summary>
-    ''' <param name="argKbn1">処理区分（1:取込 2:出力）</param>
-    ''' <param name="argKbn2">処理区分２（呼出元は常に "2"）</param>
+    ''' <param name="argSyoriKbn">処理区分（1:取込 2:出力）</param>
+    ''' <param name="argSyoriKbn2">処理区分２（呼出元は常に "2"）</param>
     ''' <param name="argProgramId">呼出元プログラムID</param>
-    Public Sub New(ByVal argKbn1 As String, ByVal argKbn2 As String, ByVal argProgramId As String)
-        m_Kbn1 = argKbn1
+    Public Sub New(ByVal argSyoriKbn As String, ByVal argSyoriKbn2 As String, ByVal argProgramId As String)
+        m_SyoriKbn = argSyoriKbn
         m_ProgramId = argProgramId
-        Text = If(m_Kbn1 = "1", "ファイル取込", "ファイル出力")
+        Text = If(m_SyoriKbn = "1", "ファイル取込", "ファイル出力")
         Size = New Size(520, 110)
         StartPosition = FormStartPosition.CenterParent
         txtFilePath = New TextBox With {.Name = "txtFilePath", .Dock = DockStyle.Fill}
         btnBrowse = New Button With {.Name = "btnBrowse", .Text = "参照", .Dock = DockStyle.Right}
-        btnExecute = New Button With {.Name = "btnExecute", .Text = If(m_Kbn1 = "1", "取込", "出力"), .Dock = DockStyle.Bottom, .Height = 32}
+        btnExecute = New Button With {.Name = "btnExecute", .Text = If(m_SyoriKbn = "1", "取込", "出力"), .Dock = DockStyle.Bottom, .Height = 32}
         Controls.Add(txtFilePath)
         Controls.Add(btnBrowse)
         Controls.Add(btnExecute)
@@ -66,7 +66,7 @@ Public Class Frm420107Z01T01V02_F01
     ''' 参照ボタン：取込は開く、出力は保存するファイルを選ぶ。
     ''' </summary>
     Private Sub btnBrowse_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnBrowse.Click
-        Using dlg As FileDialog = If(m_Kbn1 = "1", CType(New OpenFileDialog, FileDialog), New SaveFileDialog)
+        Using dlg As FileDialog = If(m_SyoriKbn = "1", CType(New OpenFileDialog, FileDialog), New SaveFileDialog)
             dlg.Filter = "CSV (*.csv)|*.csv"
             If dlg.ShowDialog(Me) = DialogResult.OK Then txtFilePath.Text = dlg.FileName
         End Using
@@ -81,8 +81,8 @@ Public Class Frm420107Z01T01V02_F01
             MessageBox.Show(MessageManger.GetMessage("E0742019001", "ファイル"), "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return
         End If
-        If m_Kbn1 = "1" AndAlso Not ImportFile(path) Then Return
-        If m_Kbn1 <> "1" Then ExportFile(path)
+        If m_SyoriKbn = "1" AndAlso Not ImportFile(path) Then Return
+        If m_SyoriKbn <> "1" Then ExportFile(path)
         MessageBox.Show(MessageManger.GetMessage("I0742010205", Text), "情報", MessageBoxButtons.OK, MessageBoxIcon.Information)
         DialogResult = DialogResult.OK
     End Sub

@@ -132,39 +132,39 @@ Namespace Entity
         ''' 代引まとめ精算ファイルのデータ行で、社内シーケンス（管理番号）の送り状のまとめ精算情報を更新します。
         ''' </summary>
         ''' <param name="argDataAccess">データアクセス（トランザクション中）</param>
-        ''' <param name="arg1">社内シーケンス（管理番号）</param>
+        ''' <param name="argKanriNo">社内シーケンス（管理番号）</param>
         ''' <param name="argSokinDate">送金日（まとめ入金日）</param>
-        ''' <param name="arg3">書込日</param>
+        ''' <param name="argKakikomiDate">書込日</param>
         ''' <param name="argBukkySousaKbn">物件操作区分（まとめ決済種別）</param>
-        ''' <param name="arg5">品代金額</param>
-        ''' <param name="arg6">品代消費税額</param>
-        ''' <param name="arg7">送金金額</param>
-        Public Shared Function UpdateMatomeSeisan(ByVal argDataAccess As DataAccess, ByVal arg1 As String, ByVal argSokinDate As String,
-                                                  ByVal arg3 As String, ByVal argBukkySousaKbn As String,
-                                                  ByVal arg5 As Integer, ByVal arg6 As Integer, ByVal arg7 As Integer) As Boolean
-            Return UpdateMatome(argDataAccess, arg1,
+        ''' <param name="argShinadai">品代金額</param>
+        ''' <param name="argShohizei">品代消費税額</param>
+        ''' <param name="argSokin">送金金額</param>
+        Public Shared Function UpdateMatomeSeisan(ByVal argDataAccess As DataAccess, ByVal argKanriNo As String, ByVal argSokinDate As String,
+                                                  ByVal argKakikomiDate As String, ByVal argBukkySousaKbn As String,
+                                                  ByVal argShinadai As Integer, ByVal argShohizei As Integer, ByVal argSokin As Integer) As Boolean
+            Return UpdateMatome(argDataAccess, argKanriNo,
                                 "matome_nyukin_ymd = :nyukin_ymd, matome_kakikomi_ymd = :kakikomi_ymd, matome_kessai_sbt = :kessai_sbt," &
                                 " matome_shinadai_kingaku = :shinadai, matome_shinashohizei_kingaku = :shohizei, matome_sokin_kingaku = :sokin",
-                                "nyukin_ymd", ToYmd(argSokinDate), "kakikomi_ymd", ToYmd(arg3), "kessai_sbt", argBukkySousaKbn,
-                                "shinadai", arg5, "shohizei", arg6, "sokin", arg7)
+                                "nyukin_ymd", ToYmd(argSokinDate), "kakikomi_ymd", ToYmd(argKakikomiDate), "kessai_sbt", argBukkySousaKbn,
+                                "shinadai", argShinadai, "shohizei", argShohizei, "sokin", argSokin)
         End Function
 
         ''' <summary>
         ''' 決済日データ（43項目）の行で、社内シーケンス（管理番号）の送り状のまとめ決済情報を更新します。
         ''' </summary>
         ''' <param name="argDataAccess">データアクセス（トランザクション中）</param>
-        ''' <param name="arg1">社内シーケンス（管理番号）</param>
-        ''' <param name="arg2">決済日（経理日）</param>
-        ''' <param name="arg3">書込日</param>
-        ''' <param name="arg4">まとめ決済種別</param>
-        ''' <param name="arg5">品代金額</param>
-        ''' <param name="arg6">送金金額</param>
-        Public Shared Function UpdateMatomeKessai(ByVal argDataAccess As DataAccess, ByVal arg1 As String, ByVal arg2 As String, ByVal arg3 As String,
-                                                  ByVal arg4 As String, ByVal arg5 As Integer, ByVal arg6 As Integer) As Boolean
-            Return UpdateMatome(argDataAccess, arg1,
+        ''' <param name="argKanriNo">社内シーケンス（管理番号）</param>
+        ''' <param name="argKeiriDate">決済日（経理日）</param>
+        ''' <param name="argKakikomiDate">書込日</param>
+        ''' <param name="argKessaiSbt">まとめ決済種別</param>
+        ''' <param name="argShinadai">品代金額</param>
+        ''' <param name="argSokin">送金金額</param>
+        Public Shared Function UpdateMatomeKessai(ByVal argDataAccess As DataAccess, ByVal argKanriNo As String, ByVal argKeiriDate As String, ByVal argKakikomiDate As String,
+                                                  ByVal argKessaiSbt As String, ByVal argShinadai As Integer, ByVal argSokin As Integer) As Boolean
+            Return UpdateMatome(argDataAccess, argKanriNo,
                                 "matome_keiri_ymd = :keiri_ymd, matome_kakikomi_ymd = :kakikomi_ymd, matome_kessai_sbt = :kessai_sbt," &
                                 " matome_shinadai_kingaku = :shinadai, matome_sokin_kingaku = :sokin",
-                                "keiri_ymd", ToYmd(arg2), "kakikomi_ymd", ToYmd(arg3), "kessai_sbt", arg4, "shinadai", arg5, "sokin", arg6)
+                                "keiri_ymd", ToYmd(argKeiriDate), "kakikomi_ymd", ToYmd(argKakikomiDate), "kessai_sbt", argKessaiSbt, "shinadai", argShinadai, "sokin", argSokin)
         End Function
 
         ''' <summary>
