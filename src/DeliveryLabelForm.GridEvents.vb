@@ -409,7 +409,7 @@ Partial Public Class DeliveryLabelForm
 
 
     '配達状況@1照会処理
-    Private Sub frgGrid_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub frgGrid_TrackingNoDoubleClick(sender As Object, e As System.Windows.Forms.MouseEventArgs)
         Dim htInfo As HitTestInfo
         Dim strKanriNo As String
 

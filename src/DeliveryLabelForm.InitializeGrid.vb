@@ -465,7 +465,7 @@ Partial Public Class DeliveryLabelForm
         '追跡なしの時カーソル制御 マウス関連
         AddHandler frgGrid.MouseMove, AddressOf frgGrid_MouseMove
         '追跡なしの時カーソル制御 ダブルクリック関連
-        AddHandler frgGrid.MouseDoubleClick, AddressOf frgGrid_MouseDown
+        AddHandler frgGrid.MouseDoubleClick, AddressOf frgGrid_TrackingNoDoubleClick
         'マウスがエリアから外れたとき
         AddHandler frgGrid.MouseLeave, AddressOf frgGrid_MouseLeave
 
