@@ -18,8 +18,9 @@ Partial Public Class DeliveryLabelForm
     ''' <summary>
     ''' Checks one edited cell against the rules for its column caption. Each failing rule shows
     ''' one modal error box and returns False at once, so a call shows at most one message and
-    ''' the remaining rules for that column are not reached. True comes only from the base check
-    ''' at the end, after every rule for the column has passed. Every rule reads frgGrid;
+    ''' the remaining rules for that column are not reached. Apart from the header row, which
+    ''' passes at once, True comes only from the base check at the end, after every rule for the
+    ''' column has passed. Every rule reads frgGrid;
     ''' argGrid is only handed on to the base class.
     ''' </summary>
     Protected Overrides Function CheckGridItem(ByVal argGrid As Object, ByVal argRow As Integer, ByVal argCol As Integer) As Boolean

@@ -288,7 +288,7 @@ Partial Public Class DeliveryLabelForm
         ' The print number choices depend on the start mode, unlike the fixed code categories
         ' around it.
         frgGrid.Cols("print_no").DataMap = service.SelectPrintNoDropDownItemsForGrid(m_startMode)
-        ' The same 敬称区分 category feeds the recipient, requester and shipment-destination title
+        ' The same 敬称区分 category feeds the recipient, requester and pickup-location title
         ' columns.
         frgGrid.Cols("todoke_keisho_kbn").DataMap = fnc.GetComboHash("敬称区分")
         frgGrid.Cols("todoke_mail1_sbt").DataMap = fnc.GetComboHash("メール１種別")
