@@ -58,7 +58,7 @@ Partial Public Class DeliveryLabelForm
         End If
         Z01I01V01.SubKanshiMsgForm.ExecuteExists = True
 
-        Dim COUNT As Integer
+        Dim i As Integer
         Dim startCellKANRI_NO As String
         Dim endCellKANRI_NO As String
         Dim ErrInfo As String
@@ -73,17 +73,17 @@ Partial Public Class DeliveryLabelForm
             ' Row 0 is the grid's header row, so the scan starts at 1. The lock range runs
             ' from the smallest to the largest selected kanri_no by string comparison. For
             ' example, A005, A002 and A010 give start A002 and end A010.
-            For COUNT = 1 To frgGrid.Rows.Count - 1
-                If frgGrid(COUNT, "選択") = True Then
+            For i = 1 To frgGrid.Rows.Count - 1
+                If frgGrid(i, "選択") = True Then
                     If (startCellKANRI_NO = "" And endCellKANRI_NO = "") Then
-                        startCellKANRI_NO = frgGrid(COUNT, "kanri_no").ToString.Trim
-                        endCellKANRI_NO = frgGrid(COUNT, "kanri_no").ToString.Trim
+                        startCellKANRI_NO = frgGrid(i, "kanri_no").ToString.Trim
+                        endCellKANRI_NO = frgGrid(i, "kanri_no").ToString.Trim
                     Else
-                        If (frgGrid(COUNT, "kanri_no").ToString.Trim > endCellKANRI_NO) Then
-                            endCellKANRI_NO = frgGrid(COUNT, "kanri_no").ToString.Trim
+                        If (frgGrid(i, "kanri_no").ToString.Trim > endCellKANRI_NO) Then
+                            endCellKANRI_NO = frgGrid(i, "kanri_no").ToString.Trim
                         End If
-                        If (frgGrid(COUNT, "kanri_no").ToString.Trim < startCellKANRI_NO) Then
-                            startCellKANRI_NO = frgGrid(COUNT, "kanri_no").ToString.Trim
+                        If (frgGrid(i, "kanri_no").ToString.Trim < startCellKANRI_NO) Then
+                            startCellKANRI_NO = frgGrid(i, "kanri_no").ToString.Trim
                         End If
                     End If
                 End If
@@ -92,16 +92,16 @@ Partial Public Class DeliveryLabelForm
             ' With no row selected no lock is taken, but the delete flow still goes on to the
             ' confirmations.
             If startCellKANRI_NO <> "" And endCellKANRI_NO <> "" Then
-                Dim sProID As String = String.Empty
-                Dim ret1 As Boolean = T070XclCtl.LockRec(MAIN_PG_ID,
-                                                         Sakujo_PG_ID,
-                                                         Sakujo_Kbn,
-                                                         startCellKANRI_NO,
-                                                         endCellKANRI_NO,
-                                                         sProID)
-                ' On a failed lock, sProID is shown as the error text and nothing is deleted.
-                If ret1 = False Then
-                    MessageBox.Show(sProID, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Dim strLockMsg As String = String.Empty
+                Dim lockResult As Boolean = T070XclCtl.LockRec(MAIN_PG_ID,
+                                                              Sakujo_PG_ID,
+                                                              Sakujo_Kbn,
+                                                              startCellKANRI_NO,
+                                                              endCellKANRI_NO,
+                                                              strLockMsg)
+                ' On a failed lock, strLockMsg is shown as the error text and nothing is deleted.
+                If lockResult = False Then
+                    MessageBox.Show(strLockMsg, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub
                 End If
             End If
@@ -146,34 +146,32 @@ Partial Public Class DeliveryLabelForm
                 da.BeginTransaction()
                 Dim goFlgG As Boolean = False
 
-                Dim yubin_sbt As String
+                Dim hikikaekin_syuyaku_kbn As String
                 Dim syuyaku_kanri_no As String
                 Dim yuso_kosu_syuyaku_no As String
 
                 For id As Integer = 1 To frgGrid.Rows.Count - 1
                     If CBool(frgGrid(id, "選択")) = True Then
-                        Dim kanri_no As String = DBHelper.GetString(frgGrid(id, "kanri_no"))
                         syuyaku_kanri_no = DBHelper.GetString(frgGrid(id, "syuyaku_kanri_no"))
                         yuso_kosu_syuyaku_no = DBHelper.GetString(frgGrid(id, "yuso_kosu_syuyaku_no"))
 
-                        yubin_sbt = DBHelper.GetString(frgGrid(id, "hikikaekin_syuyaku_kbn"))
+                        hikikaekin_syuyaku_kbn = DBHelper.GetString(frgGrid(id, "hikikaekin_syuyaku_kbn"))
                         If syuyaku_kanri_no.Trim.Equals(String.Empty) And yuso_kosu_syuyaku_no.Trim.Equals(String.Empty) Then
                             service.PhysicalDelete(frgGrid(id, "kanri_no"), da, m_startMode, "")
                         Else
-                            If Not yubin_sbt.Equals("1") Then
+                            If Not hikikaekin_syuyaku_kbn.Equals("1") Then
                                 service.PhysicalDelete(frgGrid(id, "kanri_no"), da, m_startMode, "")
                             Else
                                 ' GetSyuyakuData gets "1" here and "0" in the LogicDelete
                                 ' branch. If it returns no rows, nothing is deleted for this
                                 ' grid row.
-                                Dim dtSyukaSaki As DataTable = service.GetSyuyakuData("", yuso_kosu_syuyaku_no, "1", m_startMode)
-                                If dtSyukaSaki.Rows.Count > 0 Then
+                                Dim dtSyuyaku As DataTable = service.GetSyuyakuData("", yuso_kosu_syuyaku_no, "1", m_startMode)
+                                If dtSyuyaku.Rows.Count > 0 Then
                                     ' The group confirmation is asked at most once per run.
                                     ' Cancelling rolls back every row already deleted in this
                                     ' transaction, not just this one.
                                     If Not goFlgG Then
-                                        Dim strGoFlg1 As String = "引換金集約されている複数個口データが選択されています。同一の複数個口データを全て削除しますが、よろしいですか？"
-                                        If MessageBox.Show(strGoFlg1, "情報", MessageBoxButtons.OKCancel, MessageBoxIcon.Information, MessageBoxDefaultButton.Button2) <> Windows.Forms.DialogResult.OK Then
+                                        If MessageBox.Show("引換金集約されている複数個口データが選択されています。同一の複数個口データを全て削除しますが、よろしいですか？", "情報", MessageBoxButtons.OKCancel, MessageBoxIcon.Information, MessageBoxDefaultButton.Button2) <> Windows.Forms.DialogResult.OK Then
                                             da.Rollback()
                                             Exit Sub
                                         End If
@@ -195,28 +193,26 @@ Partial Public Class DeliveryLabelForm
                 da.BeginTransaction()
                 Dim goFlg As Boolean = False
 
-                Dim yubin_sbt1 As String
+                Dim hikikaekin_syuyaku_kbn1 As String
                 Dim syuyaku_kanri_no1 As String
                 Dim yuso_kosu_syuyaku_no1 As String
 
                 For id As Integer = 1 To frgGrid.Rows.Count - 1
                     If CBool(frgGrid(id, "選択")) = True Then
-                        Dim kanri_no1 As String = DBHelper.GetString(frgGrid(id, "kanri_no"))
                         syuyaku_kanri_no1 = DBHelper.GetString(frgGrid(id, "syuyaku_kanri_no"))
                         yuso_kosu_syuyaku_no1 = DBHelper.GetString(frgGrid(id, "yuso_kosu_syuyaku_no"))
 
-                        yubin_sbt1 = DBHelper.GetString(frgGrid(id, "hikikaekin_syuyaku_kbn"))
+                        hikikaekin_syuyaku_kbn1 = DBHelper.GetString(frgGrid(id, "hikikaekin_syuyaku_kbn"))
                         If syuyaku_kanri_no1.Trim.Equals(String.Empty) And yuso_kosu_syuyaku_no1.Trim.Equals(String.Empty) Then
                             service.LogicDelete(frgGrid(id, "kanri_no"), da, m_startMode, "", False)
-                        ElseIf Not yubin_sbt1.Equals("1") Then
+                        ElseIf Not hikikaekin_syuyaku_kbn1.Equals("1") Then
                             service.LogicDelete(frgGrid(id, "kanri_no"), da, m_startMode, "", False)
                             service.UpdateSyuyakuData(syuyaku_kanri_no1, yuso_kosu_syuyaku_no1, m_startMode, False)
                         Else
-                            Dim dtSyukaSaki As DataTable = service.GetSyuyakuData("", yuso_kosu_syuyaku_no1, "0", m_startMode)
-                            If dtSyukaSaki.Rows.Count > 0 Then
+                            Dim dtSyuyaku As DataTable = service.GetSyuyakuData("", yuso_kosu_syuyaku_no1, "0", m_startMode)
+                            If dtSyuyaku.Rows.Count > 0 Then
                                 If Not goFlg Then
-                                    Dim strGoFlg As String = "引換金集約されている複数個口データが選択されています。同一の複数個口データを全て削除しますが、よろしいですか？"
-                                    If MessageBox.Show(strGoFlg, "情報", MessageBoxButtons.OKCancel, MessageBoxIcon.Information, MessageBoxDefaultButton.Button2) <> Windows.Forms.DialogResult.OK Then
+                                    If MessageBox.Show("引換金集約されている複数個口データが選択されています。同一の複数個口データを全て削除しますが、よろしいですか？", "情報", MessageBoxButtons.OKCancel, MessageBoxIcon.Information, MessageBoxDefaultButton.Button2) <> Windows.Forms.DialogResult.OK Then
                                         da.Rollback()
                                         Exit Sub
                                     End If
@@ -412,8 +408,8 @@ Partial Public Class DeliveryLabelForm
         dtFwd.Columns.Add("seq_no", GetType(Integer))
         dtFwd.AcceptChanges()
 
-        Dim columnList As New List(Of Object)(dtFwd.Columns.Count)
-        columnList.Clear()
+        Dim syuyakuNoList As New List(Of Object)(dtFwd.Columns.Count)
+        syuyakuNoList.Clear()
 
         ' Only selected rows whose login_group_id matches the login group are taken. The
         ' grouping key is syuyaku_kanri_no, or yuso_kosu_syuyaku_no when the first is empty.
@@ -438,7 +434,7 @@ Partial Public Class DeliveryLabelForm
                 End If
 
                 If Not syuyaku_kanri_no.Equals(String.Empty) Then
-                    columnList.Add(syuyaku_kanri_no)
+                    syuyakuNoList.Add(syuyaku_kanri_no)
                 End If
             End If
         Next
@@ -446,7 +442,7 @@ Partial Public Class DeliveryLabelForm
         ' Unselected rows that share a collected group number are added after the selected
         ' ones. For example, selected K1 in group G and unselected K2 in group G give rows (0,
         ' K1) and (1, K2).
-        If columnList.Count > 0 Then
+        If syuyakuNoList.Count > 0 Then
             For i As Integer = 0 To frgGrid.Rows.Count - 1
                 Dim chk As Boolean = frgGrid(i, "選択").ToString.Equals("True")
                 If Not chk Then
@@ -458,12 +454,9 @@ Partial Public Class DeliveryLabelForm
                     End If
 
                     If Not i_syuyaku_kanri_no.Equals(String.Empty) Then
-                        For j As Integer = 0 To columnList.Count - 1
-                            Dim s As String = columnList(j).ToString
-                            If i_syuyaku_kanri_no.Equals(s) Then
-                                Dim kanri_no As String
-                                kanri_no = Utility.Core.ReplaceNullValueAsString(frgGrid(i, "kanri_no"), String.Empty)
-                                dtGrid.Rows.Add(rowCounter, kanri_no)
+                        For j As Integer = 0 To syuyakuNoList.Count - 1
+                            If i_syuyaku_kanri_no.Equals(syuyakuNoList(j).ToString) Then
+                                dtGrid.Rows.Add(rowCounter, Utility.Core.ReplaceNullValueAsString(frgGrid(i, "kanri_no"), String.Empty))
                                 rowCounter += 1
                                 Exit For
                             End If
@@ -479,9 +472,9 @@ Partial Public Class DeliveryLabelForm
 
             ' The work table is written before the print dialog is shown. The list is reloaded
             ' after the dialog closes.
-            service.UpdateT070WrkTblFwdDat(dtGrid, "420107H06P01V01")
+            service.UpdateT070WrkTblFwdDat(dtGrid, ShipmentHistoryPrintForm.PROCESS_ID)
 
-            Dim frmObj As New ShipmentHistoryPrintForm("420107M01P02V01", m_startMode)
+            Dim frmObj As New ShipmentHistoryPrintForm(MAIN_PG_ID, m_startMode)
             frmObj.ShowDialog()
             frmObj.Dispose()
 
