@@ -351,7 +351,7 @@ Partial Class DeliveryLabelForm
                 ' The count is reset before every send so it reflects only this run. A non-empty
                 ' return from SendData is treated as the error text.
                 SendDataCount = 0
-                result = CenterServiceAction.SendData(Byd.Connection.DataAccess.GetInstance, "2", SystemContext.LoginUserID, "420107M01P02V01", SendDataCount)
+                result = CenterServiceAction.SendData(Byd.Connection.DataAccess.GetInstance, "2", SystemContext.LoginUserID, MAIN_PG_ID, SendDataCount)
                 If result <> String.Empty Then
                     'デフォルトデータ作成異常
                     MessageBox.Show(result, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -386,7 +386,6 @@ Partial Class DeliveryLabelForm
                 'データグリッドにより更新処理
                 Dim dt As DataTable = New DataTable
                 Dim seq_no As Integer = 0
-                Dim retMsg As String = String.Empty
                 ' sort_seq keeps the selected rows in grid order. value01 carries each row's
                 ' kanri_no.
                 dt.Columns.Add("sort_seq")
@@ -435,7 +434,7 @@ Partial Class DeliveryLabelForm
 
                 argWtingForm.SetMessage("顧客マスタ登録中．．．")
 
-                Dim sdt As Byd.Connection.DataAccess
+                Dim da As Byd.Connection.DataAccess
                 Dim Wt_dt As DataTable
                 Dim frg_dt As DataTable = DirectCast(frgGrid.DataSource, DataTable)
 
@@ -445,17 +444,16 @@ Partial Class DeliveryLabelForm
                 Wt_dt.Columns.Add("seq_no", GetType(Integer))
                 Wt_dt.AcceptChanges()
 
-                Dim LenCol As Integer = Wt_dt.Columns.Count
-                Dim oValues As New List(Of Object)(LenCol)
+                Dim oValues As New List(Of Object)(Wt_dt.Columns.Count)
                 Dim Prog_percent As Integer = 0
                 Dim Prog_j As Integer
                 Dim Prog_line As Integer = -1
                 Dim ErrKey As New List(Of String)
-                sdt = Byd.Connection.DataAccess.GetInstance
+                da = Byd.Connection.DataAccess.GetInstance
 
                 '----2015 Start ｱﾗｰﾄ機能追加の対応 --------------
                 Dim DataInsert As Boolean = False  'DBへのデータの登録有無を判断するために使用する
-                Dim GridKanriNo As String
+                Dim GridKokyakuKey As String
 
                 For i As Integer = 0 To frgGrid.Rows.Count - 1
                     ' A row counts as selected only when the cell's text is exactly "True".
@@ -476,23 +474,23 @@ Partial Class DeliveryLabelForm
                             Wt_dt.Rows.Add(oValues.ToArray)
 
                             ' 運賃計算子に搭載されているままの項目値の場合(※初期値)トリム処理後スペースになる為ジャンプ時には考慮
-                            GridKanriNo = ReplaceNullValueAsString(frgGrid.Rows(i)("todoke_kokyaku_key_cd"), String.Empty).Trim
+                            GridKokyakuKey = ReplaceNullValueAsString(frgGrid.Rows(i)("todoke_kokyaku_key_cd"), String.Empty).Trim
                             ' 届け先顧客Keyが同じレコードがグリッドに複数存在する
-                            If ErrKey.Contains(GridKanriNo) Then
+                            If ErrKey.Contains(GridKokyakuKey) Then
                                 MessageBox.Show(MessageManger.GetMessage("E0742019112"), "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                                 Return False
                             End If
 
-                            If GridKanriNo <> String.Empty Then
-                                ' 管理NO退避
-                                ErrKey.Add(GridKanriNo)
+                            If GridKokyakuKey <> String.Empty Then
+                                ' 届け先顧客Key退避
+                                ErrKey.Add(GridKokyakuKey)
                                 ' The master is queried only until one selected key is found to
                                 ' exist already. DataInsert then means at least one selected
                                 ' recipient is already registered.
                                 If Not DataInsert Then
 
                                     ' アラート対象新規作成レコード件数用のクエリを実行
-                                    Dim dtKokyakuChk As DataTable = T070CliMst.GetAllKokyakuDataByID(GridKanriNo,
+                                    Dim dtKokyakuChk As DataTable = T070CliMst.GetAllKokyakuDataByID(GridKokyakuKey,
                                                                                                      SystemContext.LoginUserID,
                                                                                                      SystemContext.LoginGroupID,
                                                                                                      "2",
@@ -530,8 +528,8 @@ Partial Class DeliveryLabelForm
 
                             Dim dr As DataRow = Wt_dt.Rows(i)
                             ' 顧客データが既に存在しているかチェック
-                            Dim dtKokyakuKeyKanriNo As String = ReplaceNullValueAsString(Wt_dt.Rows(i).Item("todoke_kokyaku_key_cd"), String.Empty).Trim
-                            Dim dtKokyaku As DataTable = T070CliMst.GetAllKokyakuDataByID(dtKokyakuKeyKanriNo, _
+                            Dim KokyakuKey As String = ReplaceNullValueAsString(Wt_dt.Rows(i).Item("todoke_kokyaku_key_cd"), String.Empty).Trim
+                            Dim dtKokyaku As DataTable = T070CliMst.GetAllKokyakuDataByID(KokyakuKey, _
                                                                                         SystemContext.LoginUserID, _
                                                                                         SystemContext.LoginGroupID, _
                                                                                         "2", _
@@ -539,10 +537,10 @@ Partial Class DeliveryLabelForm
 
                             ' A blank key, or a key with no master row, is inserted. A non-blank
                             ' key that is found is updated.
-                            If dtKokyakuKeyKanriNo = String.Empty Or dtKokyaku.Rows.Count < 1 Then    ' 新規登録
-                                T070CliMst.InsertData(sdt, dr, m_KokyakuInsertCount, m_KokyakuInsertSuccess, m_KokyakuInsertError)
-                            ElseIf dtKokyakuKeyKanriNo <> String.Empty And dtKokyaku.Rows.Count > 0 Then '更新
-                                T070CliMst.UpdateData(sdt, dr, dtKokyakuKeyKanriNo, m_KokyakuUpdateCount, m_KokyakuUpdateSuccess, m_KokyakuUpdateError)
+                            If KokyakuKey = String.Empty Or dtKokyaku.Rows.Count < 1 Then    ' 新規登録
+                                T070CliMst.InsertData(da, dr, m_KokyakuInsertCount, m_KokyakuInsertSuccess, m_KokyakuInsertError)
+                            ElseIf KokyakuKey <> String.Empty And dtKokyaku.Rows.Count > 0 Then '更新
+                                T070CliMst.UpdateData(da, dr, KokyakuKey, m_KokyakuUpdateCount, m_KokyakuUpdateSuccess, m_KokyakuUpdateError)
                             End If
 
                             Prog_j = i + 1
@@ -558,15 +556,15 @@ Partial Class DeliveryLabelForm
                         ' inserted. Progress moves only on inserts, so it may stop short of 100%.
                         For i = 0 To Wt_dt.Rows.Count - 1
                             Dim dr As DataRow = Wt_dt.Rows(i)
-                            Dim dtKokyakuKeyKanriNo As String = ReplaceNullValueAsString(Wt_dt.Rows(i).Item("todoke_kokyaku_key_cd"), String.Empty).Trim
-                            Dim dtKokyaku As DataTable = T070CliMst.GetAllKokyakuDataByID(dtKokyakuKeyKanriNo, _
+                            Dim KokyakuKey As String = ReplaceNullValueAsString(Wt_dt.Rows(i).Item("todoke_kokyaku_key_cd"), String.Empty).Trim
+                            Dim dtKokyaku As DataTable = T070CliMst.GetAllKokyakuDataByID(KokyakuKey, _
                                                                                         SystemContext.LoginUserID, _
                                                                                         SystemContext.LoginGroupID, _
                                                                                         "2", _
                                                                                         Nothing) ' [引数]帳票名
 
-                            If dtKokyakuKeyKanriNo = String.Empty Or dtKokyaku.Rows.Count < 1 Then    ' 新規登録
-                                T070CliMst.InsertData(sdt, dr, m_KokyakuInsertCount, m_KokyakuInsertSuccess, m_KokyakuInsertError)
+                            If KokyakuKey = String.Empty Or dtKokyaku.Rows.Count < 1 Then    ' 新規登録
+                                T070CliMst.InsertData(da, dr, m_KokyakuInsertCount, m_KokyakuInsertSuccess, m_KokyakuInsertError)
                                 Prog_j = i + 1
                                 Prog_percent = Prog_j * 100 \ Wt_dt.Rows.Count
                                 If Prog_percent \ 10 <> Prog_line Then
@@ -581,7 +579,7 @@ Partial Class DeliveryLabelForm
                     ' アラート対象新規作成レコードが存在しない場合
                     For i = 0 To Wt_dt.Rows.Count - 1
                         Dim dr As DataRow = Wt_dt.Rows(i)
-                        T070CliMst.InsertData(sdt, dr, m_KokyakuInsertCount, m_KokyakuInsertSuccess, m_KokyakuInsertError)
+                        T070CliMst.InsertData(da, dr, m_KokyakuInsertCount, m_KokyakuInsertSuccess, m_KokyakuInsertError)
                         Prog_j = i + 1
                         Prog_percent = Prog_j * 100 \ Wt_dt.Rows.Count
                         If Prog_percent \ 10 <> Prog_line Then
@@ -604,12 +602,11 @@ Partial Class DeliveryLabelForm
                             Dim ExecFlg As New CenterServiceAction.ExecuteFlg
                             Dim retMsg As String = String.Empty
                             ExecFlg.SYUKKASAKI_RENKEI_RECV = True
-                            ' outFormID is passed empty here, unlike the receive job above, which
+                            ' The form ID is passed empty here, unlike the receive job above, which
                             ' passes FormID.
-                            Dim outFormID As String = String.Empty
                             bRet = CenterServiceAction.ExecuteCenterLinkageAction(ExecFlg, _
                                                                                   SystemContext.LoginUserID, _
-                                                                                  outFormID, _
+                                                                                  String.Empty, _
                                                                                   retMsg)
                             If Not bRet Then
                                 MessageBox.Show(retMsg, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
