@@ -105,12 +105,12 @@ Partial Public Class DeliveryLabelForm
         MyBase.Initialize()
         fnc = New ShippingHistoryLogic(Me)
         service = New UnchinPrintEntity()
-        m_Controls.Add(cmbPRINT_NO)                 '.取込日付
+        m_Controls.Add(cmbPRINT_NO)                 '.送り状種別
         m_Controls.Add(cmbHIDUKE_KBN)               '.日付区分（ドロップダウンリスト）
         m_Controls.Add(txtYMD_FR)                   '.期間（From）
         m_Controls.Add(txtYMD_TO)                   '.期間（To）
         m_Controls.Add(cmbLOGIN_USER_ID)            '.ユーザID （ドロップダウンリスト）
-        m_Controls.Add(chkTodokeKbn)                '.拡張区分
+        m_Controls.Add(chkTodokeKbn)                '.お届け先区分
         m_Controls.Add(chklIraiKbn)                 '.依頼主区分
         m_Controls.Add(chkSyukasakiKbn)             '.出荷先区分
         m_Controls.Add(txtTSUISEKI_NO)              '.追跡番号
