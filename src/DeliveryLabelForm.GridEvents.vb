@@ -45,13 +45,13 @@ Partial Public Class DeliveryLabelForm
         If e.Col = 1 Then
 
             '選択件数を表示
-            Dim rowCnt As Integer = Me.frgGrid.GetSelectCount()
+            Dim selectedCnt As Integer = Me.frgGrid.GetSelectCount()
             ' Button states are recomputed only for edits in column 1. Edits in other columns only
             ' mark the row as updated.
-            Me.lblSelectedCnt.Text = String.Format("選択件数：{0}", rowCnt.ToString("#,##0"))
+            Me.lblSelectedCnt.Text = String.Format("選択件数：{0}", selectedCnt.ToString("#,##0"))
 
             '選択件数でアクティベートを切り替える
-            If rowCnt > 0 Then
+            If selectedCnt > 0 Then
 
                 ' Outside the trash view, 元に戻す keeps its previous state while rows are selected.
                 ' With zero rows selected, it is always disabled.
@@ -332,10 +332,10 @@ Partial Public Class DeliveryLabelForm
 
         'セルにリンク設定可能フラグ
         Dim isLinkAble As Boolean
-        Dim isHaistTrue As Boolean
+        Dim isNonLinkCell As Boolean
 
         isLinkAble = False
-        isHaistTrue = False
+        isNonLinkCell = False
 
         ' マウスが移動した位置（マウスがあるセル）がデータ部の場合
         If (hitPos.Type.Equals(HitTestTypeEnum.Cell)) Then
@@ -360,12 +360,12 @@ Partial Public Class DeliveryLabelForm
 
                             '表示文字列の幅を取得
                             '新バージョン対応 2018/9/19
-                            Dim gtxLen As Integer = CInt(gra.MeasureString(rng.DataDisplay, Me.frgGrid.Font).Width)
+                            Dim textWidth As Integer = CInt(gra.MeasureString(rng.DataDisplay, Me.frgGrid.Font).Width)
 
                             'セル範囲（余白を防くため両サイドに -1）かつ
                             '表示文字列幅以内かを判断する
                             If e.X >= rct.Left + 1 And e.X <= rct.Right - 1 Then
-                                If (e.X - rct.Left) <= gtxLen Then
+                                If (e.X - rct.Left) <= textWidth Then
                                     isLinkAble = True
                                 End If
                             End If
@@ -383,7 +383,7 @@ Partial Public Class DeliveryLabelForm
                         Using gra As Graphics = Me.frgGrid.CreateGraphics
                             Dim rct As Rectangle = Me.frgGrid.GetCellRect(hitPos.Row, hitPos.Column, False)
                             If e.X >= rct.Left + 1 And e.X <= rct.Right - 1 Then
-                                isHaistTrue = True
+                                isNonLinkCell = True
                             End If
                         End Using
                     End If
@@ -398,7 +398,7 @@ Partial Public Class DeliveryLabelForm
             Me.Cursor = Cursors.Hand
         End If
 
-        If isHaistTrue Then
+        If isNonLinkCell Then
 
             'カーソルを元に戻す
             Me.Cursor = Cursors.Default
@@ -413,7 +413,7 @@ Partial Public Class DeliveryLabelForm
         Dim htInfo As HitTestInfo
         Dim strKanriNo As String
 
-        Dim masterStr As String
+        Dim strTsuisekiNo As String
         Dim strKeyTo As String
         Dim strKeyFrom As String
 
@@ -440,7 +440,7 @@ Partial Public Class DeliveryLabelForm
         Dim StatusRevision As DataRow
         Dim LastHandlingDateStr As String
         Dim LastHandlingDate As DateTime
-        Dim ResultCD As String
+        Dim LastStatusPrefix As String
 
         Try
 
@@ -463,13 +463,13 @@ Partial Public Class DeliveryLabelForm
                                 ''-->追加 ハイパーリンク化 20170329
                                 masterData = Me.frgGrid.GetCellRange(htInfo.Row, htInfo.Column)
 
-                                masterStr = ReplaceNullValueAsString(Me.frgGrid(htInfo.Row, htInfo.Column), String.Empty)
+                                strTsuisekiNo = ReplaceNullValueAsString(Me.frgGrid(htInfo.Row, htInfo.Column), String.Empty)
 
 
                                 ' The tracking page opens before the record lock is tried. If the
                                 ' lock fails, the page stays open but no status is fetched or
                                 ' stored.
-                                System.Diagnostics.Process.Start(Me.CreateHyperLinkUrl(New String() {masterStr}))
+                                System.Diagnostics.Process.Start(Me.CreateHyperLinkUrl(New String() {strTsuisekiNo}))
 
                                 ' The trimmed kanri_no of the clicked row is both ends of the
                                 ' locked key range.
@@ -495,7 +495,7 @@ Partial Public Class DeliveryLabelForm
 
                                 tsCl = New CenterInterface.TrackingInformationService
 
-                                dtTrcNoRange = T040MTrcNoRangeSymCpy.FindByPrimaryKey(masterStr)
+                                dtTrcNoRange = T040MTrcNoRangeSymCpy.FindByPrimaryKey(strTsuisekiNo)
 
                                 '108 署名コード(追跡番号種別コード)の取得
                                 If dtTrcNoRange.Rows.Count > 0 Then
@@ -514,7 +514,7 @@ Partial Public Class DeliveryLabelForm
                                     Rparam.Item("TrackingNoTypeCode") = TrackNumTypCd
                                     Rparam.Item("FormatType") = "01"
                                     Rparam.Item("ConvertFlg") = "1"
-                                    Rparam.Item("TrackingNo00") = masterStr
+                                    Rparam.Item("TrackingNo00") = strTsuisekiNo
 
                                     '↓↓↓変換元情報が入った変数を追加する
                                     dtTrcNoRange.Rows.Add(Rparam)
@@ -588,13 +588,13 @@ Partial Public Class DeliveryLabelForm
                                                 LastHandlingDateStr = String.Empty
                                                 LastHandlingDate = New Date
 
-                                                ResultCD = String.Empty
+                                                LastStatusPrefix = String.Empty
 
                                                 LastHandlingDateStr = ReplaceNullValueAsString(dt.Rows(0).Item("LastHandlingDate"), String.Empty).Trim()
 
                                                 If Not LastStatusStr = String.Empty Then
                                                     '状態コードの先頭2桁を取る
-                                                    ResultCD = LastStatusStr.Substring(0, 2).Trim
+                                                    LastStatusPrefix = LastStatusStr.Substring(0, 2).Trim
                                                 End If
 
                                                 ' The handling date is written only for prefixes 52
@@ -602,7 +602,7 @@ Partial Public Class DeliveryLabelForm
                                                 ' date must be eight digits in yyyyMMdd form. An
                                                 ' empty or differently shaped value makes ParseExact
                                                 ' throw, and the Catch shows that as an error.
-                                                If ((ResultCD = "52" Or ResultCD = "53") And Not LastStatusStr = "5236") Then
+                                                If ((LastStatusPrefix = "52" Or LastStatusPrefix = "53") And Not LastStatusStr = "5236") Then
                                                     LastHandlingDate = Date.ParseExact(LastHandlingDateStr, "yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture)
                                                     .Item(htInfo.Row, "haikan_sagyo_ymd") = LastHandlingDate
                                                 End If
@@ -757,10 +757,7 @@ Partial Public Class DeliveryLabelForm
                     ' control as invalid.
                     If groupNm = String.Empty Then
                         lblTODOKE_GROUP_NM.Text = String.Empty
-                        Dim msgnum As String = "E0742019004"
-                        Dim ErrorMsg() As String = {"お届け先グループコード"}
-
-                        MessageBox.Show(MessageManger.GetMessage(msgnum, ErrorMsg), "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        MessageBox.Show(MessageManger.GetMessage("E0742019004", "お届け先グループコード"), "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
                         Return False
                     Else
