@@ -40,10 +40,10 @@ Partial Public Class DeliveryLabelForm
         ' With nothing ticked, no transfer is written and the output form is not opened.
         If ImgPrimariDt.Rows.Count > 0 Then
             '転送処理
-            service.UpdateT070WrkTblFwdDat(ImgPrimariDt, "420107M01P02V01")
+            service.UpdateT070WrkTblFwdDat(ImgPrimariDt, MAIN_PG_ID)
 
             '出力フォーム起動
-            Dim frm As New jp.pelrora.LabelPrintClient.Z01T01V02.Frm420107Z01T01V02_F01("2", "2", "420107M01P02V01")
+            Dim frm As New jp.pelrora.LabelPrintClient.Z01T01V02.Frm420107Z01T01V02_F01("2", "2", MAIN_PG_ID)
             ' The output form gets the same start mode as this form.
             frm.StartMode = m_startMode
             frm.ShowDialog()
@@ -122,25 +122,25 @@ Partial Public Class DeliveryLabelForm
                     For rowIdx = 1 To frgGrid.Rows.Count - 1
                         If CBool(frgGrid(rowIdx, "選択")) = True Then
 
-                            Dim strAryKanriNo, strAryHikikaeSyuyakuNo, strAryCheck As String
+                            Dim strAryKanriNo, strYusoKosuSyuyakuNo, strSyuyakuKanriNo As String
                             strAryKanriNo = DBHelper.GetString(frgGrid(rowIdx, "kanri_no"))
-                            strAryCheck = DBHelper.GetString(frgGrid(rowIdx, "syuyaku_kanri_no"))
-                            strAryHikikaeSyuyakuNo = DBHelper.GetString(frgGrid(rowIdx, "yuso_kosu_syuyaku_no"))
+                            strSyuyakuKanriNo = DBHelper.GetString(frgGrid(rowIdx, "syuyaku_kanri_no"))
+                            strYusoKosuSyuyakuNo = DBHelper.GetString(frgGrid(rowIdx, "yuso_kosu_syuyaku_no"))
                             hikikaemotoFlg = DBHelper.GetString(frgGrid(rowIdx, "hikikaekin_syuyaku_kbn"))
                             ' A row with neither bundle number is restored on its own. A
                             ' bundled row whose hikikaekin_syuyaku_kbn is not "1" is restored
                             ' and its bundle data is updated. A cash-on-delivery bundle is
                             ' restored only when GetSyuyakuData returns rows; otherwise that
                             ' row is skipped.
-                            If strAryCheck.Trim.Equals(String.Empty) And strAryHikikaeSyuyakuNo.Trim.Equals(String.Empty) Then
+                            If strSyuyakuKanriNo.Trim.Equals(String.Empty) And strYusoKosuSyuyakuNo.Trim.Equals(String.Empty) Then
                                 service.Recover(CStr(frgGrid(rowIdx, "kanri_no")), data, m_startMode, "")
 
                             ElseIf hikikaemotoFlg.Equals("1") = False Then
                                 service.Recover(CStr(frgGrid(rowIdx, "kanri_no")), data, m_startMode, "")
-                                service.UpdateSyuyakuData(strAryCheck, strAryHikikaeSyuyakuNo, m_startMode, True)
+                                service.UpdateSyuyakuData(strSyuyakuKanriNo, strYusoKosuSyuyakuNo, m_startMode, True)
                             Else
                                 '引換金集約対象は、他にあり得るかどうか
-                                syukkaList = service.GetSyuyakuData("", strAryHikikaeSyuyakuNo, "1", m_startMode)
+                                syukkaList = service.GetSyuyakuData("", strYusoKosuSyuyakuNo, "1", m_startMode)
                                 If syukkaList.Rows.Count > 0 Then
                                     ' The question is asked at most once per call, however
                                     ' many bundled groups are ticked. Cancelling rolls back
@@ -161,7 +161,7 @@ Partial Public Class DeliveryLabelForm
                                         End If
                                         yesToAll = True
                                     End If
-                                    service.Recover(CStr(frgGrid(rowIdx, "kanri_no")), data, m_startMode, strAryHikikaeSyuyakuNo)
+                                    service.Recover(CStr(frgGrid(rowIdx, "kanri_no")), data, m_startMode, strYusoKosuSyuyakuNo)
                                 End If
 
                             End If
@@ -280,9 +280,9 @@ Partial Public Class DeliveryLabelForm
                                             & kanriNo_inValue _
                                             & ")")
 
-                                Dim dtSoufuShudouveKanri As DataTable
-                                dtSoufuShudouveKanri = Entity.T070DpcPlnTrxHer.GetT070DpcPlnTrxHerData3(data, sb.ToString, String.Empty)
-                                If dtSoufuShudouveKanri.Rows.Count > 0 Then
+                                Dim dtPrinted As DataTable
+                                dtPrinted = Entity.T070DpcPlnTrxHer.GetT070DpcPlnTrxHerData3(data, sb.ToString, String.Empty)
+                                If dtPrinted.Rows.Count > 0 Then
                                     MessageBox.Show(MessageManger.GetMessage("E0742019079"), _
                                                     "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                                     ' The throw skips straight to the Catch after the message
@@ -310,9 +310,9 @@ Partial Public Class DeliveryLabelForm
                                     & kanriNo_inValue _
                                     & ")")
 
-                        Dim dtSoufuShudouveKanri As DataTable
-                        dtSoufuShudouveKanri = Entity.T070DpcPlnTrxHer.GetT070DpcPlnTrxHerData3(data, sb.ToString, String.Empty)
-                        If dtSoufuShudouveKanri.Rows.Count > 0 Then
+                        Dim dtPrinted As DataTable
+                        dtPrinted = Entity.T070DpcPlnTrxHer.GetT070DpcPlnTrxHerData3(data, sb.ToString, String.Empty)
+                        If dtPrinted.Rows.Count > 0 Then
                             MessageBox.Show(MessageManger.GetMessage("E0742019079"), _
                                                 "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             Throw New Exception("")
@@ -339,25 +339,25 @@ Partial Public Class DeliveryLabelForm
                 For rowIdx = 1 To frgGrid.Rows.Count - 1
                     If CBool(frgGrid(rowIdx, "選択")) = True Then
 
-                        Dim strAryKanriNo, strAryHikikaeSyuyakuNo, strAryCheck As String
+                        Dim strAryKanriNo, strYusoKosuSyuyakuNo, strSyuyakuKanriNo As String
                         strAryKanriNo = DBHelper.GetString(frgGrid(rowIdx, "kanri_no"))
-                        strAryCheck = DBHelper.GetString(frgGrid(rowIdx, "syuyaku_kanri_no"))
-                        strAryHikikaeSyuyakuNo = DBHelper.GetString(frgGrid(rowIdx, "yuso_kosu_syuyaku_no"))
+                        strSyuyakuKanriNo = DBHelper.GetString(frgGrid(rowIdx, "syuyaku_kanri_no"))
+                        strYusoKosuSyuyakuNo = DBHelper.GetString(frgGrid(rowIdx, "yuso_kosu_syuyaku_no"))
                         Dim hikikaemotoFlg As String
                         hikikaemotoFlg = DBHelper.GetString(frgGrid(rowIdx, "hikikaekin_syuyaku_kbn"))
-                        If strAryCheck.Trim.Equals(String.Empty) And strAryHikikaeSyuyakuNo.Trim.Equals(String.Empty) Then
+                        If strSyuyakuKanriNo.Trim.Equals(String.Empty) And strYusoKosuSyuyakuNo.Trim.Equals(String.Empty) Then
                             service.LogicDelete(frgGrid(rowIdx, "kanri_no"), data, m_startMode, "", False)
 
                         ElseIf hikikaemotoFlg.Equals("1") = False And Not m_startMode = 1 Then
                             service.LogicDelete(frgGrid(rowIdx, "kanri_no"), data, m_startMode, "", False)
 
-                            service.UpdateSyuyakuData(strAryCheck, strAryHikikaeSyuyakuNo, m_startMode, False)
+                            service.UpdateSyuyakuData(strSyuyakuKanriNo, strYusoKosuSyuyakuNo, m_startMode, False)
 
                         Else
                             ' This branch runs only when m_startMode is 1, so every row with
                             ' either bundle number is handled here. The multi-parcel wording
                             ' is the one shown.
-                            syukkaList = service.GetSyuyakuData("", strAryHikikaeSyuyakuNo, "0", m_startMode)
+                            syukkaList = service.GetSyuyakuData("", strYusoKosuSyuyakuNo, "0", m_startMode)
                             If syukkaList.Rows.Count > 0 Then
                                 If yesToAll = False Then
                                     Dim question As String
@@ -378,7 +378,7 @@ Partial Public Class DeliveryLabelForm
                                     End If
                                     yesToAll = True
                                 End If
-                                service.LogicDelete(frgGrid(rowIdx, "kanri_no"), data, m_startMode, strAryHikikaeSyuyakuNo, False)
+                                service.LogicDelete(frgGrid(rowIdx, "kanri_no"), data, m_startMode, strYusoKosuSyuyakuNo, False)
                             End If
 
                         End If
@@ -410,13 +410,13 @@ Partial Public Class DeliveryLabelForm
                 For rowIdx = 1 To frgGrid.Rows.Count - 1
                     If CBool(frgGrid(rowIdx, "選択")) = True Then
 
-                        Dim strAryKanriNo, strAryHikikaeSyuyakuNo, strAryCheck As String
+                        Dim strAryKanriNo, strYusoKosuSyuyakuNo, strSyuyakuKanriNo As String
                         strAryKanriNo = DBHelper.GetString(frgGrid(rowIdx, "kanri_no"))
-                        strAryCheck = DBHelper.GetString(frgGrid(rowIdx, "syuyaku_kanri_no"))
-                        strAryHikikaeSyuyakuNo = DBHelper.GetString(frgGrid(rowIdx, "yuso_kosu_syuyaku_no"))
+                        strSyuyakuKanriNo = DBHelper.GetString(frgGrid(rowIdx, "syuyaku_kanri_no"))
+                        strYusoKosuSyuyakuNo = DBHelper.GetString(frgGrid(rowIdx, "yuso_kosu_syuyaku_no"))
                         Dim hikikaemotoFlg As String
                         hikikaemotoFlg = DBHelper.GetString(frgGrid(rowIdx, "hikikaekin_syuyaku_kbn"))
-                        If strAryCheck.Trim.Equals(String.Empty) And strAryHikikaeSyuyakuNo.Trim.Equals(String.Empty) Then
+                        If strSyuyakuKanriNo.Trim.Equals(String.Empty) And strYusoKosuSyuyakuNo.Trim.Equals(String.Empty) Then
                             ' After the committed delete, each row is restored and tracking
                             ' number 1 is cleared, in the same order as the first pass.
                             service.Recover(frgGrid(rowIdx, "kanri_no"), data, m_startMode, "")
@@ -427,14 +427,14 @@ Partial Public Class DeliveryLabelForm
                             service.Recover(frgGrid(rowIdx, "kanri_no"), data, m_startMode, "")
                             '追跡番号1削除処理
                             service.ClearTsuisekiNo1(frgGrid(rowIdx, "kanri_no"), data, m_startMode, "", Nothing)
-                            service.UpdateSyuyakuData(strAryCheck, strAryHikikaeSyuyakuNo, m_startMode, True)
+                            service.UpdateSyuyakuData(strSyuyakuKanriNo, strYusoKosuSyuyakuNo, m_startMode, True)
 
                         Else
-                            syukkaList = service.GetSyuyakuData("", strAryHikikaeSyuyakuNo, "1", m_startMode)
+                            syukkaList = service.GetSyuyakuData("", strYusoKosuSyuyakuNo, "1", m_startMode)
                             If syukkaList.Rows.Count > 0 Then
-                                service.Recover(frgGrid(rowIdx, "kanri_no"), data, m_startMode, strAryHikikaeSyuyakuNo)
+                                service.Recover(frgGrid(rowIdx, "kanri_no"), data, m_startMode, strYusoKosuSyuyakuNo)
                                 '追跡番号1削除処理
-                                service.ClearTsuisekiNo1(frgGrid(rowIdx, "kanri_no"), data, m_startMode, strAryHikikaeSyuyakuNo, syukkaList)
+                                service.ClearTsuisekiNo1(frgGrid(rowIdx, "kanri_no"), data, m_startMode, strYusoKosuSyuyakuNo, syukkaList)
                             End If
 
                         End If
