@@ -115,26 +115,25 @@ Partial Public Class DeliveryLabelForm
 
     Private Sub DeliveryLabelForm_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         '発送先ユーザーチェック
-        Dim dt_currentComInfo As DataRow = T070MemberDic.GetCurrentComMemberInfo()
+        Dim currentComInfo As DataRow = T070MemberDic.GetCurrentComMemberInfo()
         '返送処理
         If m_startMode = 0 Then
             ' The check runs only in start mode 0 when the current member's env_kbn is "0". It
             ' only warns and does not close the form.
-            If Not dt_currentComInfo Is Nothing Then
-                If Utility.Core.ReplaceNullValueAsString(dt_currentComInfo("env_kbn"), String.Empty).Equals("0") Then
-                    Dim dt As DataTable = Me.SetCondition
-                    Dim dtData As DataTable = service.GetT070DpcPlnTrxHerData(dt, m_startMode)
+            If Not currentComInfo Is Nothing Then
+                If Utility.Core.ReplaceNullValueAsString(currentComInfo("env_kbn"), String.Empty).Equals("0") Then
+                    Dim dtData As DataTable = service.GetT070DpcPlnTrxHerData(Me.SetCondition, m_startMode)
                     If dtData IsNot Nothing Then
-                        Dim sort_jyoken As String = Nothing
+                        Dim filter_jyoken As String = Nothing
                         ' Each clause ends with a space so that the next AND joins correctly. The
                         ' filter finds return rows that were printed, have a tracking date and
                         ' have no reservation slip.
-                        sort_jyoken &= "yubin_sbt = 0 "         '返送便
-                        sort_jyoken &= "AND okuriprint_ymd IS NOT NULL "    '送状印刷
-                        sort_jyoken &= "AND yoyakumake_ymd IS NULL "        '予約票
-                        sort_jyoken &= "AND tsuiseki_no_ymd IS NOT NULL "
+                        filter_jyoken &= "yubin_sbt = 0 "         '返送便
+                        filter_jyoken &= "AND okuriprint_ymd IS NOT NULL "    '送状印刷
+                        filter_jyoken &= "AND yoyakumake_ymd IS NULL "        '予約票
+                        filter_jyoken &= "AND tsuiseki_no_ymd IS NOT NULL "
                         If dtData.Rows.Count >= 1 Then
-                            Dim rowData() As DataRow = dtData.Select(sort_jyoken)
+                            Dim rowData() As DataRow = dtData.Select(filter_jyoken)
                             If rowData.Count >= 1 Then
                                 MessageBox.Show(Utility.MessageManger.GetMessage("E0742019118"), _
                                                "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -167,7 +166,7 @@ Partial Public Class DeliveryLabelForm
         Next
 
         If lstSelectedItem.Count > 0 Then
-            Dim printForm As l01P01V01.Frm420107l01P01V01 = New l01P01V01.Frm420107l01P01V01(lstSelectedItem, "420107M01P02V01")
+            Dim printForm As l01P01V01.Frm420107l01P01V01 = New l01P01V01.Frm420107l01P01V01(lstSelectedItem, MAIN_PG_ID)
             printForm.ShowDialog()
         End If
     End Sub
@@ -176,8 +175,6 @@ Partial Public Class DeliveryLabelForm
 #Region "再印刷"
     Public Sub RePrint()
         Try
-            '履歴作成チェックボックスをチェックしたかどうかフラグを初期化
-            Dim isCheckedRirekiSakuseiFlg As Boolean = False
 
             '取込種類＝「3」は再印刷にてデータ取得可能
             If Not Me.frgGrid.DataSource Is Nothing AndAlso _
@@ -212,7 +209,7 @@ Partial Public Class DeliveryLabelForm
 
             Dim prtype As String = String.Empty
             Dim print_no As String = String.Empty
-            Dim chk_kanri_no As String = String.Empty
+            Dim chk_yubin_sbt As String = String.Empty
             Dim chk_tsuiseki_no As String = String.Empty
             Dim chk_daibiki_sbt As String = String.Empty
             Dim chk_kakitome_security_sbt As String = String.Empty
@@ -273,7 +270,7 @@ Partial Public Class DeliveryLabelForm
                     End If
 
                     '郵便種別
-                    chk_kanri_no = Utility.Core.ReplaceNullValueAsString(Me.frgGrid(i, "yubin_sbt"), String.Empty)
+                    chk_yubin_sbt = Utility.Core.ReplaceNullValueAsString(Me.frgGrid(i, "yubin_sbt"), String.Empty)
                     '追跡連携番号
                     chk_tsuiseki_no = Utility.Core.ReplaceNullValueAsString(Me.frgGrid(i, "tsuiseki_no"), String.Empty)
                     '代引種別
@@ -286,7 +283,7 @@ Partial Public Class DeliveryLabelForm
                     jyuryo = Utility.Core.ReplaceNullValueAsLong(Me.frgGrid(i, "shohin_jyuryo_amn"), 0)
 
                     'ゆうメールの場合
-                    If chk_kanri_no = "5" Then
+                    If chk_yubin_sbt = "5" Then
                         'エラー
                         MessageBox.Show(Utility.MessageManger.GetMessage("E0742019110"), _
                                         "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -294,7 +291,7 @@ Partial Public Class DeliveryLabelForm
                     End If
 
                     '郵便種別=ゆうパックの場合
-                    If chk_kanri_no = "1" And Not chk_tsuiseki_no = String.Empty And chk_daibiki_sbt = "0" And chk_kakitome_security_sbt = "0" Then
+                    If chk_yubin_sbt = "1" And Not chk_tsuiseki_no = String.Empty And chk_daibiki_sbt = "0" And chk_kakitome_security_sbt = "0" Then
 
                         'エラー
                         MessageBox.Show(Utility.MessageManger.GetMessage("E0742019111"), _
@@ -304,7 +301,7 @@ Partial Public Class DeliveryLabelForm
                     End If
 
                     'ゆうパックの場合
-                    If chk_kanri_no = "1" Then
+                    If chk_yubin_sbt = "1" Then
                         'リトルセット、または重量が1001g超の場合
                         If chk_field_yobi03 = "1" OrElse _
                             jyuryo > 1001 Then
@@ -377,9 +374,7 @@ Partial Public Class DeliveryLabelForm
 
                 '再印刷の時は検索データが更新されないため、ここでメッセージを表示する
                 If (printResult = "IF") Then
-                    Dim strMsg As String = String.Empty
-                    strMsg = Utility.MessageManger.GetMessage("I0742010205", "印刷処理")
-                    MessageBox.Show(strMsg, "情報", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    MessageBox.Show(Utility.MessageManger.GetMessage("I0742010205", "印刷処理"), "情報", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
             End If
 
@@ -499,7 +494,7 @@ Partial Public Class DeliveryLabelForm
         Dim checkFlgYubinType_YubinSkbn4 As Boolean = False
         Dim lstSelectedItem As New List(Of String)
         Dim field_yobi03 As String
-        Dim printForm As Sub420107M01P02V01_4
+        Dim copyForm As Sub420107M01P02V01_4
         Dim yubin_sbt As String
         For i As Integer = 1 To Me.frgGrid.Rows.Count - 1
             If CType(Me.frgGrid(i, "選択"), Boolean) = True Then
@@ -532,8 +527,8 @@ Partial Public Class DeliveryLabelForm
         End If
 
         If lstSelectedItem.Count > 0 Then
-            printForm = New Sub420107M01P02V01_4(lstSelectedItem, m_startMode, checkFlgYubinType_YubinSkbn4)
-            printForm.ShowDialog()
+            copyForm = New Sub420107M01P02V01_4(lstSelectedItem, m_startMode, checkFlgYubinType_YubinSkbn4)
+            copyForm.ShowDialog()
             ' The grid is searched again after the dialog closes, whatever the dialog result.
             Search(True)
         End If
@@ -554,7 +549,7 @@ Partial Public Class DeliveryLabelForm
 
 #Region "ファイル入力"
     Public Sub FileInput()
-        Dim frm As Frm420107Z01T01V02_F01 = New Frm420107Z01T01V02_F01("1", "2", "420107M01P02V01")
+        Dim frm As Frm420107Z01T01V02_F01 = New Frm420107Z01T01V02_F01("1", "2", MAIN_PG_ID)
         'STARTモード
         frm.StartMode = Me.m_startMode
         ' No search follows the import dialog, so imported rows appear only after the next search.
