@@ -115,7 +115,7 @@ Partial Public Class DeliveryLabelForm
         Dim allchk As Boolean = False
 
         ' When none of the three party checkboxes is ticked, the phone, name, address and zip
-        ' filters apply to the sender, the requester and the recipient together.
+        ' filters apply to the pickup location, the requester and the recipient together.
         If chkTodokeKbn.Checked = False And chklIraiKbn.Checked = False And chkSyukasakiKbn.Checked = False Then
             allchk = True
         End If
@@ -234,8 +234,8 @@ Partial Public Class DeliveryLabelForm
         If chklIraiKbn.Checked Or allchk Then
             dr("goirai_kokyaku_adr") = txtKOKYAKU_ADR.Text
             dr("goirai_kokyaku_zip") = txtKOKYAKU_ZIP.Text.Replace("-", String.Empty) '記号除外
-            ' The mail address filter exists only for the requester and the recipient. The sender
-            ' has no mail column.
+            ' The mail address filter exists only for the requester and the recipient. The pickup
+            ' location has no mail column.
             dr("goirai_mail_adr") = txtMAIL_ADR.Text
         End If
 
@@ -401,8 +401,7 @@ Partial Public Class DeliveryLabelForm
             ' "a,b,c", read as member, PC and login user. Fewer parts throw
             ' IndexOutOfRangeException, and extra parts are ignored. The login user name columns
             ' are never filled here.
-            Dim org_commember_id As String = cmbMoto_commember_id.SelectedValue.ToString()
-            m_commember_id = org_commember_id.Split(","c)
+            m_commember_id = cmbMoto_commember_id.SelectedValue.ToString().Split(","c)
             dr("moto_commember_id") = m_commember_id(0)
             dr("moto_pc_id") = m_commember_id(1)
             dr("moto_login_user_id") = m_commember_id(2)
@@ -410,8 +409,7 @@ Partial Public Class DeliveryLabelForm
 
         '先会員ID(3つに分解)
         If cmbSaki_com_member_id.Text.Length > 0 Then
-            Dim org_commember_id As String = cmbSaki_com_member_id.SelectedValue.ToString()
-            s_commember_id = org_commember_id.Split(","c)
+            s_commember_id = cmbSaki_com_member_id.SelectedValue.ToString().Split(","c)
             dr("saki_com_member_id") = s_commember_id(0)
             dr("saki_com_pc_id") = s_commember_id(1)
             dr("saki_login_user_id") = s_commember_id(2)
