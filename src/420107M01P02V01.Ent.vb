@@ -28,7 +28,6 @@ Public Class UnchinPrintEntity
     ''' <remarks>送り状データ一覧を取得する</remarks>
     Public Function GetT070DpcPlnTrxHerData(ByVal condition As DataTable, ByVal argStartMode As Integer) As DataTable
         Dim row As DataRow = Nothing
-        Dim dts As DataTable
         Dim strQuery As New StringBuilder
         Dim dtsData1 As DataTable
         Dim dtsData2 As DataTable
@@ -147,7 +146,7 @@ Public Class UnchinPrintEntity
         End If
 
         '集荷時後場先
-        '依頼人電話
+        '集荷先電話
         If Not String.IsNullOrEmpty(row.Item("syuka_kokyaku_tel").ToString) Then
             If SystemContext.SysInfo.SQLType = EnumSQLType.AccessDataBase Then
                 strQuery.AppendLine(" AND ( IIF(ISNULL(syuka_kokyaku_tel),'', syuka_kokyaku_tel) LIKE " & SqlHelper.GetSqlCharForString("%" + row.Item("syuka_kokyaku_tel") + "%"))
@@ -189,7 +188,7 @@ Public Class UnchinPrintEntity
         End If
 
 
-        '依頼人名
+        '集荷先名
         If Not String.IsNullOrEmpty(row.Item("syuka_kokyaku_nm").ToString) Then
             If SystemContext.SysInfo.SQLType = EnumSQLType.MSSQLServer Then
                 strQuery.AppendLine(" AND (isnull(syuka_kokyaku1_nm,'') + isnull(syuka_kokyaku2_nm,'') LIKE '%" & SqlHelper.ConvertSingleQuot(row.Item("syuka_kokyaku_nm").ToString) & "%'")
@@ -235,7 +234,7 @@ Public Class UnchinPrintEntity
         End If
 
 
-        '依頼人住所１～３
+        '集荷先住所１～３
         If Not String.IsNullOrEmpty(row.Item("syuka_kokyaku_adr").ToString) Then
             If SystemContext.SysInfo.SQLType = EnumSQLType.MSSQLServer Then
                 strQuery.AppendLine(" AND (isnull(syuka_kokyaku_adr1,'') + isnull(syuka_kokyaku_adr2,'') + isnull(syuka_kokyaku_adr3,'') LIKE '%" & SqlHelper.ConvertSingleQuot(row.Item("syuka_kokyaku_adr").ToString) & "%'")
@@ -275,7 +274,7 @@ Public Class UnchinPrintEntity
             strQuery.Append(" ) ")
         End If
 
-        '依頼人郵便
+        '集荷先郵便
         If Not String.IsNullOrEmpty(row.Item("syuka_kokyaku_zip").ToString) Then
             strQuery.AppendLine(" AND (syuka_kokyaku_zip LIKE '" & SqlHelper.ConvertSingleQuot(row.Item("syuka_kokyaku_zip").ToString) & "%'")
         End If
@@ -385,7 +384,7 @@ Public Class UnchinPrintEntity
                 If Not strMotochaku.Equals(String.Empty) Then
                     strMotochaku += " OR "
                 End If
-                '想定入力している値は0：元払い、 1：着払い、2：充当指定
+                '想定入力している値は0：元払い、 1：着払い、2：代引
                 Select Case strMotochaku_sbt
                     Case "0"
                         strMotochaku += "motochaku_sbt = '0' AND daibiki_sbt = '0'"
@@ -679,7 +678,6 @@ Public Class UnchinPrintEntity
     ''' <remarks>管理NOに該当する送り状データを取得する</remarks>
     Public Function GetT070DpcPlnTrxHerData(ByVal argKANRI_NO As String) As DataRow
 
-        Dim dts As DataTable
         Dim strQuery As New StringBuilder
         Dim dtsData1 As DataTable
         Dim dtsData2 As DataTable
@@ -980,8 +978,7 @@ Public Class UnchinPrintEntity
         strQuery.AppendLine("SELECT " & SqlHelper.ConvertSqlDate())
         Try
             prepQuery = DataAccess.GetInstance.CreatePreparedQuery(strQuery.ToString)
-            Dim dt As DateTime = DBHelper.GetDateTime(prepQuery.GetFirstRow.Item(0))
-            Return dt.ToString("yyyyMMdd")
+            Return DBHelper.GetDateTime(prepQuery.GetFirstRow.Item(0)).ToString("yyyyMMdd")
         Catch ex As Exception
             Throw ex
         Finally
@@ -1119,7 +1116,6 @@ Public Class UnchinPrintEntity
 
         Dim ddItems As Controls.DropDownItems = Nothing
 
-        Dim strSelect As New StringBuilder
         Try
             Dim dtsData As DataTable = Nothing
 
@@ -1136,14 +1132,14 @@ Public Class UnchinPrintEntity
 
             ddItems = New Controls.DropDownItems
             ddItems.Add(String.Empty, String.Empty)
-            For Each dtsSingleData As DataRow In dtsData.Rows
+            For Each drwData As DataRow In dtsData.Rows
 
                 Dim strComprint_no As String
                 Dim strReportType_nm As String
 
 
-                strComprint_no = dtsSingleData.Item("comprint_no").ToString
-                strReportType_nm = dtsSingleData.Item("report_type_nm").ToString.Trim
+                strComprint_no = drwData.Item("comprint_no").ToString
+                strReportType_nm = drwData.Item("report_type_nm").ToString.Trim
                 ddItems.Add(strComprint_no, strReportType_nm)
 
             Next
@@ -1270,18 +1266,18 @@ Public Class UnchinPrintEntity
     ''' <summary>
     ''' 出荷処理
     ''' </summary>
-    ''' <param name="argSyuyaku"></param>
+    ''' <param name="argSyuyakuKanriNo"></param>
     ''' <remarks></remarks>
-    Public Sub UpdateSyuyakuData(ByVal argSyuyaku As String, ByVal argSyuyaku1 As String, ByVal argStartMode As Integer _
+    Public Sub UpdateSyuyakuData(ByVal argSyuyakuKanriNo As String, ByVal argYusoKosuSyuyakuNo As String, ByVal argStartMode As Integer _
                                  , Optional ByVal argRecover As Boolean = False)
         For delKbn As Integer = 0 To 1
             Dim strDelKbn As String = delKbn.ToString
 
             Dim dtsData As DataTable = Nothing
-            If argSyuyaku.Equals(String.Empty) Then
-                dtsData = GetSyuyakuData(String.Empty, argSyuyaku1, strDelKbn, argStartMode)
+            If argSyuyakuKanriNo.Equals(String.Empty) Then
+                dtsData = GetSyuyakuData(String.Empty, argYusoKosuSyuyakuNo, strDelKbn, argStartMode)
             Else
-                dtsData = GetSyuyakuData(argSyuyaku, String.Empty, strDelKbn, argStartMode)
+                dtsData = GetSyuyakuData(argSyuyakuKanriNo, String.Empty, strDelKbn, argStartMode)
             End If
 
             Dim strTsuisekiNo As String = String.Empty
@@ -1693,7 +1689,7 @@ Public Class UnchinPrintEntity
         m_OfficeData = New Hashtable
         m_PrintNoData = New Hashtable
         m_JigyoshoShishobakoKbn = New Hashtable
-        Dim intI As Integer = 0
+        Dim intProcessed As Integer = 0
         intNow = -1
         For Each dtr As DataRow In dtsData1.Rows
             Try
@@ -1709,27 +1705,27 @@ Public Class UnchinPrintEntity
                 htHead.Add("meisai_no", Core.ReplaceNullValueAsString(dtr.Item("meisai_no"), String.Empty))
                 htHead.Add("meisai_eda_no", Core.ReplaceNullValueAsString(dtr.Item("meisai_eda_no"), String.Empty))
 
-                Dim sbt As String = Core.ReplaceNullValueAsString(dtr.Item("yubin_sbt"), String.Empty)
+                Dim strYubinSbt As String = Core.ReplaceNullValueAsString(dtr.Item("yubin_sbt"), String.Empty)
                 If Not String.IsNullOrEmpty(Core.ReplaceNullValueAsString(dtr.Item("haikan_sagyo_ymd"), String.Empty)) Then
                     '#1205 【仮】運賃計算処理についてエラーが発生した場合のエラー件数カウントについての不具合
                     argError += 1
-                ElseIf sbt = "0" Then
+                ElseIf strYubinSbt = "0" Then
                     'ゆうパック計算
-                    Dim dcr As YuPackUnchinResult = CalculateYuPackUnchin(dtr)
-                    If dcr.Result Then
+                    Dim unchinResult As YuPackUnchinResult = CalculateYuPackUnchin(dtr)
+                    If unchinResult.Result Then
                         '計算OK
-                        htYupack.Add("unchin_amn", dcr.Unchin_amn)
-                        htYupack.Add("fukurounchin_amn", dcr.fukurounchin_amn)
-                        htYupack.Add("kihonryokin_amn", dcr.Kihonryokin_amn)
-                        htYupack.Add("warimashi_amn", dcr.Warimashi_amn)
-                        htYupack.Add("horei_amn", dcr.horei_amn)
-                        htYupack.Add("waribiki_amn", dcr.Waribiki_amn)
-                        htYupack.Add("yuubinsyokei_amn", dcr.Yuubinsyokei_amn)
-                        htYupack.Add("daibiki_hikikae_amn", dcr.Daibiki_hikikae_amn)
-                        htYupack.Add("chosei_amn", dcr.chosei_amn)
-                        htYupack.Add("sonota_amn", dcr.Sonota_amn)
-                        htYupack.Add("unchinshohizei_amn", dcr.unchinshohizei_amn)
-                        htYupack.Add("ryosyu_amn", dcr.Ryosyu_amn)
+                        htYupack.Add("unchin_amn", unchinResult.Unchin_amn)
+                        htYupack.Add("fukurounchin_amn", unchinResult.fukurounchin_amn)
+                        htYupack.Add("kihonryokin_amn", unchinResult.Kihonryokin_amn)
+                        htYupack.Add("warimashi_amn", unchinResult.Warimashi_amn)
+                        htYupack.Add("horei_amn", unchinResult.horei_amn)
+                        htYupack.Add("waribiki_amn", unchinResult.Waribiki_amn)
+                        htYupack.Add("yuubinsyokei_amn", unchinResult.Yuubinsyokei_amn)
+                        htYupack.Add("daibiki_hikikae_amn", unchinResult.Daibiki_hikikae_amn)
+                        htYupack.Add("chosei_amn", unchinResult.chosei_amn)
+                        htYupack.Add("sonota_amn", unchinResult.Sonota_amn)
+                        htYupack.Add("unchinshohizei_amn", unchinResult.unchinshohizei_amn)
+                        htYupack.Add("ryosyu_amn", unchinResult.Ryosyu_amn)
                         UpdateTable(DataAccess.GetInstance, "T070DpcPlnTrxHer_3", htYupack, htHead)
                         argSuccess += 1
                     Else
@@ -1753,21 +1749,21 @@ Public Class UnchinPrintEntity
                 Else
                     'ゆうパック以外の規格内計算
                     Dim Juryo As Long = Core.ReplaceNullValueAsLong(dtr.Item("shohin_jyuryo_amn").ToString.Replace(",", String.Empty), 0)
-                    If Juryo > 0 OrElse sbt = "9" Then
-                        Dim dcr As YubinUnchinResult = CalculateYubinUnchin(dtr)
-                        If dcr.Result Then
+                    If Juryo > 0 OrElse strYubinSbt = "9" Then
+                        Dim unchinResult As YubinUnchinResult = CalculateYubinUnchin(dtr)
+                        If unchinResult.Result Then
                             '計算OK
-                            htYupack.Add("daibiki_hikikae_amn", dcr.daibiki_hikikae_amn)
-                            htYupack.Add("kakitome_amn", dcr.kakitome_amn)
-                            htYupack.Add("kihonryokin_amn", dcr.kihonryokin_amn)
-                            htYupack.Add("ryosyu_amn", dcr.ryosyu_amn)
-                            htYupack.Add("sokutatsushitei_amn", dcr.sokutatsushitei_amn)
-                            htYupack.Add("sonota_amn", dcr.sonota_amn)
-                            htYupack.Add("unchin_amn", dcr.unchin_amn)
-                            htYupack.Add("waribiki_amn", dcr.waribiki_amn)
-                            htYupack.Add("warimashi_amn", dcr.warimashi_amn)
-                            htYupack.Add("yuubinsyokei_amn", dcr.yuubinsyokei_amn)
-                            htBody.Add("shikii_jyuryo", dcr.sikichi_jyuryo_amn)
+                            htYupack.Add("daibiki_hikikae_amn", unchinResult.daibiki_hikikae_amn)
+                            htYupack.Add("kakitome_amn", unchinResult.kakitome_amn)
+                            htYupack.Add("kihonryokin_amn", unchinResult.kihonryokin_amn)
+                            htYupack.Add("ryosyu_amn", unchinResult.ryosyu_amn)
+                            htYupack.Add("sokutatsushitei_amn", unchinResult.sokutatsushitei_amn)
+                            htYupack.Add("sonota_amn", unchinResult.sonota_amn)
+                            htYupack.Add("unchin_amn", unchinResult.unchin_amn)
+                            htYupack.Add("waribiki_amn", unchinResult.waribiki_amn)
+                            htYupack.Add("warimashi_amn", unchinResult.warimashi_amn)
+                            htYupack.Add("yuubinsyokei_amn", unchinResult.yuubinsyokei_amn)
+                            htBody.Add("shikii_jyuryo", unchinResult.sikichi_jyuryo_amn)
                             UpdateTable(DataAccess.GetInstance, "T070DpcPlnTrxHer_2", htBody, htHead)
                             UpdateTable(DataAccess.GetInstance, "T070DpcPlnTrxHer_3", htYupack, htHead)
                             argSuccess += 1
@@ -1812,9 +1808,9 @@ Public Class UnchinPrintEntity
                 argError += 1
             End Try
 
-            intI += 1
+            intProcessed += 1
             '進捗表示
-            intNext = (intI * 100) \ dtsData1.Rows.Count
+            intNext = (intProcessed * 100) \ dtsData1.Rows.Count
             If intNext \ WTSTARTDIV <> intNow Then
                 intNow = intNext \ WTSTARTDIV
                 argWtingForm.SetMessage("運賃計算処理中．．．" & (intNow * WTSTARTDIV).ToString & "%")
@@ -2121,9 +2117,9 @@ Public Class UnchinPrintEntity
 
         Dim todoke_kokyaku_zip As String = Core.ReplaceNullValueAsString(head.Item("todoke_kokyaku_zip"), String.Empty).Trim
         If m_JigyoshoShishobakoKbn.Item(todoke_kokyaku_zip) Is Nothing Then
-            Dim dtsOffice As DataTable = T021PostalCodeList.SelectDataFromPostalCode(todoke_kokyaku_zip)
-            If dtsOffice.Rows.Count > 0 Then
-                yubinUnchinParam.jigyoshoshishobako_kbn = Core.ReplaceNullValueAsString(dtsOffice.Rows(0).Item("BEsPrvMilBoxDiv"), String.Empty).Trim
+            Dim dtsPostalCode As DataTable = T021PostalCodeList.SelectDataFromPostalCode(todoke_kokyaku_zip)
+            If dtsPostalCode.Rows.Count > 0 Then
+                yubinUnchinParam.jigyoshoshishobako_kbn = Core.ReplaceNullValueAsString(dtsPostalCode.Rows(0).Item("BEsPrvMilBoxDiv"), String.Empty).Trim
                 m_JigyoshoShishobakoKbn.Add(todoke_kokyaku_zip, yubinUnchinParam.jigyoshoshishobako_kbn)
             End If
         Else
@@ -2266,9 +2262,7 @@ Public Class UnchinPrintEntity
         ElseIf TypeOf value Is DateTime Then
             statement.SetDate(key, CDate(value))
         Else
-            Dim message As String
-            message = String.Format("{0}の値に誤りがあります。 設定値 : {1}", key, IIf(value Is Nothing, "null", value))
-            Throw New ArgumentException(message)
+            Throw New ArgumentException(String.Format("{0}の値に誤りがあります。 設定値 : {1}", key, IIf(value Is Nothing, "null", value)))
         End If
     End Sub
 #End Region
