@@ -67,7 +67,7 @@ Public Class Sub420107M01P02V01_1
 
                 '実行する
                 Dim fSub420107M01P02V01_3 As New Sub420107M01P02V01_3(Me.lstKANRI_NO.Count, True)
-                ' The result dialog is told True only when the confirmation returned OK.
+                ' The result dialog is told True only when the generation dialog returned OK (every mail was built).
                 fSub420107M01P02V01_3.ShowDialog()
                 fSub420107M01P02V01_3.Dispose()
 
@@ -75,13 +75,13 @@ Public Class Sub420107M01P02V01_1
 
                 '実行しない
                 Dim fSub420107M01P02V01_3 As New Sub420107M01P02V01_3(Me.lstKANRI_NO.Count, False)
-                ' Any other confirmation result, including closing the window, passes False.
+                ' Any other result of the generation dialog (cancelled, stopped by an error, or the window closed) passes False.
                 fSub420107M01P02V01_3.ShowDialog()
                 fSub420107M01P02V01_3.Dispose()
 
             End If
             fSub420107M01P02V01_2.Dispose()
-            ' The caller gets OK even when the confirmation was declined.
+            ' The caller gets OK even when generation was cancelled or stopped by an error.
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Catch ex As System.ApplicationException
 

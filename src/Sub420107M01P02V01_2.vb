@@ -101,10 +101,9 @@ Public Class Sub420107M01P02V01_2
             WriteErrLog.WriteErrLog(ex, False)
 
             'エラーメッセージ表示
-            Dim strMessage As String = MessageManger.GetMessage("E0742019049", New String() {})
             ' The first failure stops the whole batch. Records after the failing one are not
             ' processed.
-            MessageBox.Show(strMessage, "エラー", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error, System.Windows.Forms.MessageBoxDefaultButton.Button1)
+            MessageBox.Show(MessageManger.GetMessage("E0742019049", New String() {}), "エラー", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error, System.Windows.Forms.MessageBoxDefaultButton.Button1)
 
             'プログレスバー最大値表示
             Me.progressBar.Value = Me.progressBar.Maximum
@@ -278,17 +277,17 @@ Public Class Sub420107M01P02V01_2
         ' here.
         strMailBody = strMailBody & "\r\n"
 
-        Dim strVal As String = String.Empty
+        Dim strLabel As String = String.Empty
         Dim strCode As String = String.Empty
         Dim intIndex As Integer
         For intIndex = 1 To 10
-            strVal = Utility.Core.ReplaceNullValueAsString(drMstMailText.Item("MAIL_BODY_TEXT" & intIndex.ToString.PadLeft(2, "0"c)), String.Empty)
+            strLabel = Utility.Core.ReplaceNullValueAsString(drMstMailText.Item("MAIL_BODY_TEXT" & intIndex.ToString.PadLeft(2, "0"c)), String.Empty)
             strCode = Utility.Core.ReplaceNullValueAsString(drMstMailText.Item("MAIL_BODY_COMBO" & intIndex.ToString.PadLeft(2, "0"c)), String.Empty).Trim()
-            If String.IsNullOrEmpty(strVal & strCode) = False Then
-                If String.IsNullOrEmpty(strVal) = False Then
+            If String.IsNullOrEmpty(strLabel & strCode) = False Then
+                If String.IsNullOrEmpty(strLabel) = False Then
                     ' The separator uses full-width spaces and a full-width colon, and is written
                     ' only when a label exists.
-                    strMailBody = strMailBody & strVal & "　：　"
+                    strMailBody = strMailBody & strLabel & "　：　"
                 End If
                 If String.IsNullOrEmpty(strCode) = False Then
                     Select Case strCode

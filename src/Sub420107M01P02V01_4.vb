@@ -10,7 +10,7 @@ Public Class Sub420107M01P02V01_4
     Inherits BaseSubForm
 
 #Region "定義部"
-    Dim lstKANRI_NO As List(Of String)     '受注番号リスト
+    Dim lstKANRI_NO As List(Of String)     '管理番号リスト
     Dim service As UnchinPrintEntity = Nothing
     Dim StartMode As Integer = Nothing
     Const DataName As String = "発送履歴"

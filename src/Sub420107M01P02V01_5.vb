@@ -124,8 +124,8 @@ Public Class Sub420107M01P02V01_5
             enc = System.Text.Encoding.GetEncoding("Shift-JIS")
 
             Dim separatechar As Char = ","c
-            Dim i As Integer = 0
-            Dim headertrailerCount As Integer = 0
+            Dim lineCount As Integer = 0
+            Dim trailerCount As Integer = 0
             Dim msg As String = String.Empty
             Dim sokinDate As String = String.Empty
 
@@ -166,7 +166,7 @@ Public Class Sub420107M01P02V01_5
                         ' every line is treated as a settlement-date record with no header or
                         ' trailer. Otherwise each line must start with a record type of 1, 2
                         ' or 8.
-                        If ((i = 0) And (splitResult.Length = 43)) Then
+                        If ((lineCount = 0) And (splitResult.Length = 43)) Then
                             isKessaiData = True
                         End If
 
@@ -182,7 +182,7 @@ Public Class Sub420107M01P02V01_5
                             End If
                         Else
                             '通常データ項目チェック
-                            If CheckDataItem(splitResult, msg, sokinDate, headertrailerCount) = False Then
+                            If CheckDataItem(splitResult, msg, sokinDate, trailerCount) = False Then
                                 If msg <> String.Empty Then
                                     MessageBox.Show(msg, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                                     '処理終了の場合、ファイルを閉じる
@@ -192,7 +192,7 @@ Public Class Sub420107M01P02V01_5
                             End If
                         End If
 
-                        i = i + 1
+                        lineCount = lineCount + 1
 
                     End While
 
@@ -200,7 +200,7 @@ Public Class Sub420107M01P02V01_5
                     ' line read, including the header and trailer themselves. For example, a
                     ' header, 3 data lines and a trailer give 5 lines, so the trailer's second
                     ' field must be "5".
-                    If (headertrailerCount <> i) And (isKessaiData = False) Then
+                    If (trailerCount <> lineCount) And (isKessaiData = False) Then
 
                         MessageBox.Show(MessageManger.GetMessage("E0742019216", New String() {"データ件数"}),
                                         "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -482,8 +482,6 @@ Public Class Sub420107M01P02V01_5
     Private Function UpdateKessaiData(ByVal dAccess As Byd.Connection.DataAccess, _
                                 ByVal argSplitResult() As String) As Boolean
         Try
-            Dim bukky_sousa_kbn As String = String.Empty
-
             '該当データ更新
             If Not (T070DpcPlnTrxHer.UpdateMatomeKessai(dAccess, _
                                                         argSplitResult(5),
