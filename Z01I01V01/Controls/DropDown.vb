@@ -98,10 +98,10 @@ Namespace Controls
         ''' <summary>
         ''' KBN_NAME のコード一覧を並び順どおりに選択肢にする（先頭は空白）。
         ''' </summary>
-        ''' <param name="argFlag">True のとき先頭の空白項目に argValue を表示する</param>
-        ''' <param name="argValue">先頭の空白項目の表示文字列</param>
-        Public Sub SetItems_SysCodSort(ByVal argFlag As Boolean, ByVal argValue As String)
-            SetItems(CreateItems(Entity.T070CodMst.GetCodeListSort(KBN_NAME), If(argFlag, argValue, String.Empty)))
+        ''' <param name="argShowBlankText">True のとき先頭の空白項目に argBlankText を表示する</param>
+        ''' <param name="argBlankText">先頭の空白項目の表示文字列</param>
+        Public Sub SetItems_SysCodSort(ByVal argShowBlankText As Boolean, ByVal argBlankText As String)
+            SetItems(CreateItems(Entity.T070CodMst.GetCodeListSort(KBN_NAME), If(argShowBlankText, argBlankText, String.Empty)))
         End Sub
 
         ''' <summary>

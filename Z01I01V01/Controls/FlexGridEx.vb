@@ -79,7 +79,7 @@ Namespace Controls
         End Function
 
         ''' <summary>
-        ''' 保存された列の並び・表示状態（T070WrkColumnState）を適用する。保存がなければ何もしない。
+        ''' 保存された列の表示状態（T070WrkColumnState の visible_flg）を適用する（列の並びは変えない）。保存がなければ何もしない。
         ''' </summary>
         ''' <param name="argFormName">画面キー</param>
         ''' <param name="argGridName">グリッド名</param>

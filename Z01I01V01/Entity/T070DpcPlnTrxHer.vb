@@ -124,7 +124,7 @@ Namespace Entity
                 params.AddRange({"haikan_sagyo_ymd", Date.ParseExact(DBHelper.GetString(argData.Rows(0)("LastHandlingDate")).Trim,
                                                                      "yyyyMMdd", CultureInfo.InvariantCulture)})
             End If
-            sql &= " WHERE com_member_id = :com_member_id AND com_pc_id = :com_pc_id AND kanri_no = :kanri_no"
+            sql &= OWN_KANRI_NO
             Return Execute(argDataAccess, sql, params.ToArray) > 0
         End Function
 
@@ -203,7 +203,7 @@ Namespace Entity
                     For Each kanriNo As String In argKanriNoList
                         For i As Integer = 1 To argCopyCount
                             seq += 1
-                            For Each table As String In {"T070DpcPlnTrxHer_1", "T070DpcPlnTrxHer_2", "T070DpcPlnTrxHer_3", "T070DpcPlnTrxBDw"}
+                            For Each table As String In SHIPMENT_TABLES
                                 CopyRows(da, table, kanriNo.Trim, stamp & seq.ToString("0000"), argHaisoYoteiYmd, argHaisoYoteiTimeKbn)
                             Next
                         Next

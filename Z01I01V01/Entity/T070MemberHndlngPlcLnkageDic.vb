@@ -32,9 +32,9 @@ Namespace Entity
         ''' <summary>
         ''' ログイン中の利用者の出荷元の一覧を取得します。
         ''' </summary>
-        ''' <param name="argFlag">True：自分が出荷元の行も含む</param>
-        Public Shared Function GetMotoMemberUserList(ByVal argFlag As Boolean) As DataTable
-            Return GetList({MOTO}, MOTO, If(argFlag, "(" & Mine(SAKI) & " OR " & Mine(MOTO) & ")", Mine(SAKI)))
+        ''' <param name="argIncludeSelf">True：自分が出荷元の行も含む</param>
+        Public Shared Function GetMotoMemberUserList(ByVal argIncludeSelf As Boolean) As DataTable
+            Return GetList({MOTO}, MOTO, If(argIncludeSelf, "(" & Mine(SAKI) & " OR " & Mine(MOTO) & ")", Mine(SAKI)))
         End Function
 
         ''' <summary>

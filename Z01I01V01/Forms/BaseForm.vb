@@ -180,18 +180,18 @@ Namespace Forms
         ''' <summary>
         ''' ファンクションバーの指定名称のボタンの使用可否を設定する。
         ''' </summary>
-        Protected Sub SetButtonEnable(ByVal argButtonText As String, ByVal argEnabled As Boolean)
+        Protected Sub SetButtonEnable(ByVal argButtonName As String, ByVal argEnabled As Boolean)
             For Each btn As FunctionButton In m_BarButtons
-                If btn.Parameter = argButtonText Then btn.Enabled = argEnabled
+                If btn.Parameter = argButtonName Then btn.Enabled = argEnabled
             Next
         End Sub
 
         ''' <summary>
         ''' ファンクションバーの指定名称のボタンの表示・非表示を設定し、バーを並べ直す。
         ''' </summary>
-        Protected Sub SetButtonVisible(ByVal argButtonText As String, ByVal argVisible As Boolean)
+        Protected Sub SetButtonVisible(ByVal argButtonName As String, ByVal argVisible As Boolean)
             For Each btn As FunctionButton In m_BarButtons
-                If btn.Parameter <> argButtonText Then Continue For
+                If btn.Parameter <> argButtonName Then Continue For
                 btn.Visible = argVisible
                 m_HiddenButtons.Remove(btn)
                 If Not argVisible Then m_HiddenButtons.Add(btn)
